@@ -1,0 +1,89 @@
+Imports System
+Imports System.Collections.Generic
+
+'start classes section ..............................................................................
+
+Partial Public NotInheritable Class PageData
+    Implements ICloneable
+
+    Private Name As String
+    Private Username As String
+    Private Level As Integer = 0
+    Private Permissions As New List(Of NameValue)
+    Private T1 As Integer = 0
+    Public IsSelected As Boolean = False
+    Public Sub New()
+
+    End Sub
+
+End Class
+
+Public NotInheritable Class SourceSet
+
+    Public Source As SourceKind
+    Public Pages As New List(Of PageData)
+    Public Entries As New List(Of NameValue)
+    Public ClassRules As New List(Of ONE.ClassRules)
+    Public ClassRuleLines As New List(Of ONE.ClassRuleLines)
+    Public FolderPath As String
+    Public Options As ExportOptions
+    Public SelectedIndex As Integer = -1
+    Public ParentIndex As Integer = -1
+    Public SourceIndex As Integer = -1
+    Public ClassIndex As Integer = -1
+    Public LineIndex As Integer = -1
+    Public RuleIndex As Integer = -1
+    Public GroupIndex As Integer = -1
+    Public EntryIndex As Integer = -1
+
+    ''' <summary>
+    ''' Captures the current global indexes, then copies only the parts of shared state that action
+    ''' selects. Kinds without a case keep empty lists.
+    ''' </summary>
+    Public Sub New(ByVal action As SourceKind, Optional pRepSecIdx As String = "")
+
+        ' The fields map as follows: ClassIndex takes FirstIndex, LineIndex takes SecondIndex,
+        ' RuleIndex takes LastIndex, GroupIndex takes Mode and EntryIndex takes Limit.
+        SourceIndex = CurrentIndex
+        ClassIndex = FirstIndex
+        LineIndex = SecondIndex
+        RuleIndex = LastIndex
+        GroupIndex = Mode
+        EntryIndex = Limit
+        Source = action
+
+        'save global variables
+        Select Case Source
+            ' Pages and rules are cloned, so later edits to the globals do not reach the snapshot.
+            Case SourceKind.Pages
+                For ii = 0 To AppData.Pages.Count - 1
+                    Pages.Add(CType(AppData.Pages(ii).Clone(), PageData))
+                Next
+                For ii = 0 To AppData.ClassRules.Count - 1
+                    ClassRules.Add(CType(AppData.ClassRules(ii).DeepCopy(), ONE.ClassRules))
+                Next
+            Case SourceKind.Entries
+                ' CurrentIndex must be a valid page index, because -1 makes the list indexer
+                ' throw. Entries are added as GetEntry returns them, with no Clone call.
+                For ii = 0 To AppData.Pages(CurrentIndex).GetNumberOfEntries() - 1
+                    Entries.Add(AppData.Pages(CurrentIndex).GetEntry(ii))
+                Next
+                For ii = 0 To AppData.ClassRules.Count - 1
+                    ClassRules.Add(CType(AppData.ClassRules(ii).DeepCopy(), ONE.ClassRules))
+                Next
+            Case SourceKind.Rules
+                For ii = 0 To AppData.ClassRules.Count - 1
+                    ClassRules.Add(CType(AppData.ClassRules(ii).DeepCopy(), ONE.ClassRules))
+                Next
+            Case SourceKind.RuleLines
+                ' SecondIndex must name an existing rule.
+                For ii = 0 To AppData.ClassRules(SecondIndex).GetNumberOfRuleLines() - 1
+                    ClassRuleLines.Add(CType(AppData.ClassRules(SecondIndex).GetRuleLine(ii).Clone(), ONE.ClassRuleLines))
+                Next
+            Case SourceKind.Folder
+                ' FolderPath is set only for Folder and stays Nothing otherwise.
+                FolderPath = DataFolder
+        End Select
+    End Sub
+End Class
+'end classes section.................................................................................

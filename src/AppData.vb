@@ -75,5 +75,79 @@ Partial Public Module AppData
         Public Sub New()
 
         End Sub
+
+        Public ReadOnly Property Name As String
+            Get
+                Return Key
+            End Get
+        End Property
+
+        Public ReadOnly Property csValue As String
+            Get
+                Return Key
+            End Get
+        End Property
+
+        Public ReadOnly Property Description As String
+            Get
+                Return Key
+            End Get
+        End Property
+
+        Public ReadOnly Property LetterString As String
+            Get
+                Return Key
+            End Get
+        End Property
+
+        Public ReadOnly Property myPropertyVal As String
+            Get
+                Return Key
+            End Get
+        End Property
+
+        Public ReadOnly Property csDescription As String
+            Get
+                Return Value
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Both fields are strings, so a memberwise copy is a full copy.
+        ''' </summary>
+        Public Function Clone() As Object Implements ICloneable.Clone
+            Return Me.MemberwiseClone()
+        End Function
     End Class
+
+    ''' <summary>
+    ''' What an undo or redo snapshot (SourceSet) holds. The second names of each member are the
+    ''' names the callers use for the same kind.
+    ''' </summary>
+    Public Enum SourceKind
+        Pages
+        Entries
+        Rules
+        RuleLines
+        Folder
+        propertiesAttributes = Pages
+        iModifyAttributes = Pages
+        PressCreateNewRuleKey = Pages
+        propertyValue = Entries
+        iModifyValues = Entries
+        AddingLine = Entries
+        ruleAttributes = Rules
+        iModifyRuleSets = Rules
+        transformation = RuleLines
+        LINES = RuleLines
+        SplittingRuleLine = RuleLines
+        documentName = Folder
+        TextChangesInSelectedRule = Folder
+    End Enum
+
+    Public Enum HistoryDirection
+        Undo
+        Redo
+        doUNDO = Undo
+    End Enum
 End Module

@@ -209,8 +209,8 @@ Partial Public Class FrmMain
 #Region " BACKGROUND WORK "
 
     Private Sub CancelBackgroundWork(sender As Object, e As EventArgs)
-        GetLibOrderSearchButton().Image = Resources2.GetBitmap24()
-        GetLibOrderSearchButton().Text = ResourceStrings.LookupString(1961111144)
+        StatusImageLabel().Image = Resources2.GetBitmap24()
+        StatusImageLabel().Text = ResourceStrings.LookupString(1961111144)
         ' CancelAsync only requests a stop. The button is reset at once, before the worker has
         ' finished.
         _backgroundWorker.CancelAsync()

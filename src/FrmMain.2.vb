@@ -282,7 +282,6 @@ Partial Public Class FrmMain
         Me.RulesTabs.TabIndex = 0
         Me.NotesTab.Controls.Add(Me.GetMainToolStrip)
         Me.NotesTab.Controls.Add(Me.GetNoteBox)
-        Me.NotesTab.ImageKey = ResourceStrings.LookupString(1961125795)
         Me.NotesTab.Location = New System.Drawing.Point(4, 36)
         Me.NotesTab.Margin = New System.Windows.Forms.Padding(0)
         Me.NotesTab.Name = ResourceStrings.LookupString(1961125777)
@@ -1336,7 +1335,6 @@ Partial Public Class FrmMain
         Me.TrayIcon.Text = ResourceStrings.LookupString(1961117139)
         Me.TrayIcon.Visible = True
         Me.SaveDialog.DefaultExt = ResourceStrings.LookupString(1961117125)
-        Me.SaveDialog.Filter = ResourceStrings.LookupString(1961117119)
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.WhiteSmoke

@@ -61,8 +61,8 @@ Partial Public Class FrmMain
     Private Sub RebuildRecentMenu()
         Dim index As Integer = 0
         GetMenuItemOne.DropDownItems.Clear()
-        toolStripButtonHelp.DropDownItems.Clear()
-        toolStripButtonHelp.DropDownDirection = ToolStripDropDownDirection.BelowLeft
+        GetRecentDropButton.DropDownItems.Clear()
+        GetRecentDropButton.DropDownDirection = ToolStripDropDownDirection.BelowLeft
         If File.Exists(Application.StartupPath & ResourceStrings.LookupString(1961116857)) Then
             Try
                 Dim parts As String()
@@ -74,11 +74,11 @@ Partial Public Class FrmMain
                     ' A line is skipped unless it splits into exactly two parts and the named file
                     ' exists. A line containing the separator twice is therefore dropped.
                     If parts.Count() = 2 AndAlso File.Exists(Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))) Then
-                        toolStripButtonHelp.DropDownItems.Add(Trim(parts(0)))
+                        GetRecentDropButton.DropDownItems.Add(Trim(parts(0)))
                         ' Both lists were cleared above and index counts only accepted lines, so
                         ' DropDownItems(index) is the item just added.
-                        toolStripButtonHelp.DropDownItems(index).Tag = Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))
-                        AddHandler toolStripButtonHelp.DropDownItems(index).Click, AddressOf OpenHelpFile
+                        GetRecentDropButton.DropDownItems(index).Tag = Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))
+                        AddHandler GetRecentDropButton.DropDownItems(index).Click, AddressOf OpenHelpFile
                         GetMenuItemOne.DropDownItems.Add(Trim(parts(0)))
                         GetMenuItemOne.DropDownItems(index).Tag = Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))
                         AddHandler GetMenuItemOne.DropDownItems(index).Click, AddressOf OpenHelpFile
@@ -89,17 +89,17 @@ Partial Public Class FrmMain
             Catch ex As Exception
                 ' On any read error both menus are disabled, even if some items were already
                 ' added.
-                toolStripButtonHelp.Enabled = False
+                GetRecentDropButton.Enabled = False
                 GetMenuItemOne.Enabled = False
                 Return
             End Try
         End If
         ' Zero covers a missing list file, an empty one, or one with no usable line.
         If index = 0 Then
-            toolStripButtonHelp.Enabled = False
+            GetRecentDropButton.Enabled = False
             GetMenuItemOne.Enabled = False
         Else
-            toolStripButtonHelp.Enabled = True
+            GetRecentDropButton.Enabled = True
             GetMenuItemOne.Enabled = True
         End If
     End Sub
@@ -122,7 +122,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub RebuildTemplateMenu()
-        toolStripMenuItemExamples.DropDownItems.Clear()
+        GetTemplateMenuItem.DropDownItems.Clear()
         If Directory.Exists(Application.StartupPath & ResourceStrings.LookupString(1961116826)) Then
             Dim files As String() = Directory.GetFiles(Application.StartupPath & ResourceStrings.LookupString(1961116810), ResourceStrings.LookupString(1961116797))
             ' An empty or missing folder disables the menu rather than leaving it empty.
@@ -130,18 +130,18 @@ Partial Public Class FrmMain
                 Dim fileName As String
                 Dim index As Integer = 0
                 For Each fileName In files
-                    toolStripMenuItemExamples.DropDownItems.Add(Path.GetFileNameWithoutExtension(fileName))
-                    toolStripMenuItemExamples.DropDownItems(index).Image = Resources2.GetBitmap02()
-                    toolStripMenuItemExamples.DropDownItems(index).Tag = fileName
-                    AddHandler toolStripMenuItemExamples.DropDownItems(index).Click, AddressOf OpenRecentFile
+                    GetTemplateMenuItem.DropDownItems.Add(Path.GetFileNameWithoutExtension(fileName))
+                    GetTemplateMenuItem.DropDownItems(index).Image = Resources2.GetBitmap02()
+                    GetTemplateMenuItem.DropDownItems(index).Tag = fileName
+                    AddHandler GetTemplateMenuItem.DropDownItems(index).Click, AddressOf OpenRecentFile
                     index += 1
                 Next
-                toolStripMenuItemExamples.Enabled = True
+                GetTemplateMenuItem.Enabled = True
             Else
-                toolStripMenuItemExamples.Enabled = False
+                GetTemplateMenuItem.Enabled = False
             End If
         Else
-            toolStripMenuItemExamples.Enabled = False
+            GetTemplateMenuItem.Enabled = False
         End If
     End Sub
 
@@ -172,8 +172,8 @@ Partial Public Class FrmMain
         RebuildRecentMenu()
         RebuildTemplateMenu()
 
-        toolStripButtonHelp.DropDownDirection = ToolStripDropDownDirection.BelowLeft
-        toolStripMenuItemExport.DropDownDirection = ToolStripDropDownDirection.BelowRight
+        GetRecentDropButton.DropDownDirection = ToolStripDropDownDirection.BelowLeft
+        GetRecentSlotOne.DropDownDirection = ToolStripDropDownDirection.BelowRight
 
         GridStyler.bo(ScrollGrid, True)
         AddHandler ScrollGrid.CellPainting, AddressOf DataGridViewResultCellPainting

@@ -529,7 +529,7 @@ Partial Public Class FrmMain
 
         AppData.Database = New SQLiteConnection()
 
-        AppData.Database.ConnectionString = String.Format("{0}Data Source={1}; Version=3;New=True;", Chr(34), AppData.TempPath)
+        AppData.Database.ConnectionString = String.Format("Data Source={0}; Version=3;New=True;", AppData.TempPath)
 
         AppData.Database.Open()
 

@@ -899,7 +899,7 @@ Partial Public Class FrmMain
         SecondButton().Enabled = True
 
         dataGridViewRules.Rows(e.RowIndex).ErrorText = String.Empty
-        GetValidationLabel().Text = String.Empty
+        ActionStatusLabel().Text = String.Empty
         Select Case e.ColumnIndex
             Case 0 ' RulesetName
                 AppData.ClassRules(e.RowIndex).SetRuleName(dataGridViewRules.Item(0, e.RowIndex).Value.ToString)

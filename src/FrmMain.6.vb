@@ -16,7 +16,7 @@ Partial Public Class FrmMain
         'Check for nothing
         If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
             dataGridViewRules.Rows(e.RowIndex).ErrorText = ResourceStrings.LookupString(1961122650)
-            GetRuleStatusLabel().Text = ResourceStrings.LookupString(1961122650)
+            ActionStatusLabel().Text = ResourceStrings.LookupString(1961122650)
 
             'lock everything
             ExitButton().Enabled = False
@@ -51,7 +51,7 @@ Partial Public Class FrmMain
                     If i <> x Then
                         If ArrayNames(i) = ArrayNames(x) Then
                             dataGridViewRules.Rows(e.RowIndex).ErrorText = ResourceStrings.LookupString(1961122650)
-                            GetRuleStatusLabel().Text = ResourceStrings.LookupString(1961122650)
+                            ActionStatusLabel().Text = ResourceStrings.LookupString(1961122650)
 
                             'lock everything
                             SecondButton().Enabled = False
@@ -833,14 +833,14 @@ Partial Public Class FrmMain
     ''' </summary>
     Private Sub RunValidationWorker()
         If Not _exportWorker.IsBusy Then
-            GetProgressBar().Value = 0
-            GetProgressBar().Maximum = 100
-            GetProgressBar().Visible = True
+            StatusProgressBar().Value = 0
+            StatusProgressBar().Maximum = 100
+            StatusProgressBar().Visible = True
             _exportWorker.RunWorkerAsync()
             Do
                 Application.DoEvents()
             Loop While _exportWorker.IsBusy
-            GetProgressBar().Visible = False
+            StatusProgressBar().Visible = False
         End If
     End Sub
 

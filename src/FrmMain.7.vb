@@ -375,16 +375,16 @@ Partial Public Class FrmMain
                 End If
                 If reader(3).ToString = ResourceStrings.LookupString(1961127159) Then
                     AppData.IsPaused = True
-                    btnSelectSourceExtFile.ForeColor = Color.Black
-                    btnSelectSourceExtFile.Text = ResourceStrings.LookupString(1961121161)
+                    WarningLinkLabel.ForeColor = Color.Black
+                    WarningLinkLabel.Text = ResourceStrings.LookupString(1961121161)
                     GetRecentSlotOne.Enabled = True
-                    ucPress1.Enabled = True
+                    RecentMenuItem.Enabled = True
                 Else
                     AppData.IsPaused = False
-                    btnSelectSourceExtFile.ForeColor = Color.DarkRed
-                    btnSelectSourceExtFile.Text = ResourceStrings.LookupString(1961118144)
+                    WarningLinkLabel.ForeColor = Color.DarkRed
+                    WarningLinkLabel.Text = ResourceStrings.LookupString(1961118144)
                     GetRecentSlotOne.Enabled = False
-                    ucPress1.Enabled = False
+                    RecentMenuItem.Enabled = False
                 End If
                 GetNoteBox.Text = reader(4).ToString
             End While
@@ -517,13 +517,13 @@ Partial Public Class FrmMain
     Private Sub OnCalculationProgressChanged(sender As Object, e As ProgressChangedEventArgs)
         ' ProgressBar.Value throws outside 0 to Maximum. StartCalculation sets Maximum to 100, and
         ' the reported values stay within it.
-        prgResults.Value = e.ProgressPercentage
+        StatusProgressBar.Value = e.ProgressPercentage
         Application.DoEvents()
     End Sub
 
     Private Sub OnSaveProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
         ' Same range rule as above. WriteDatabase reports 10, 20, 50, 80 and 90.
-        prgResults.Value = e.ProgressPercentage
+        StatusProgressBar.Value = e.ProgressPercentage
         Application.DoEvents()
     End Sub
 
@@ -543,14 +543,14 @@ Partial Public Class FrmMain
             AppData.IsReady = True
             GetToolStripTwo.Visible = False
             GetSplitContainer.Visible = False
-            btnResultCreateTable.Image = Resources2.GetBitmap36()
-            btnResultCreateTable.Text = ResourceStrings.LookupString(1961120928)
-            btnResultCreateTable.Visible = True
+            StatusImageLabel.Image = Resources2.GetBitmap36()
+            StatusImageLabel.Text = ResourceStrings.LookupString(1961120928)
+            StatusImageLabel.Visible = True
             Me.Cursor = Cursors.WaitCursor
             Application.UseWaitCursor = True
-            prgResults.Visible = True
-            prgResults.Value = 0
-            prgResults.Maximum = 100
+            StatusProgressBar.Visible = True
+            StatusProgressBar.Value = 0
+            StatusProgressBar.Maximum = 100
 
             StatusTextLabel.Text = ResourceStrings.LookupString(1961120909)
 
@@ -575,7 +575,7 @@ Partial Public Class FrmMain
             GetStatusLabelThree.Text = (AppData.Width - AppData.Height).ToString
             GetToolbarButtonThree.Visible = False
             GetToolbarButtonTwo.Visible = False
-            btnNext.Visible = False
+            InfoLabel.Visible = False
             ResultIsUpToDate(False)
             ' Start background Operation
             _backgroundWorker.RunWorkerAsync()
@@ -585,14 +585,14 @@ Partial Public Class FrmMain
 
     Private Sub OnCalculationCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         ' When completed:
-        btnResultCreateTable.Visible = False
+        StatusImageLabel.Visible = False
         ' The split container and toolbar are shown again on every outcome, including cancel and
         ' error.
         GetSplitContainer.Visible = True
         GetToolStripTwo.Visible = True
         If e.Cancelled = True Then
-            prgResults.Visible = False
-            prgResults.Value = 0
+            StatusProgressBar.Visible = False
+            StatusProgressBar.Value = 0
             Application.UseWaitCursor = False
             Me.Cursor = Cursors.Default
             StatusTextLabel.Text = ResourceStrings.LookupString(1961118765)
@@ -633,8 +633,8 @@ Partial Public Class FrmMain
             FillDatagridViewResult(True)
             GetSplitContainer.Visible = True
             ResultIsUpToDate(True)
-            prgResults.Visible = False
-            prgResults.Value = 0
+            StatusProgressBar.Visible = False
+            StatusProgressBar.Value = 0
             Application.UseWaitCursor = False
             Me.Cursor = Cursors.Default
             StatusTextLabel.Text = ResourceStrings.LookupString(1961118765)

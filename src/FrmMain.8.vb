@@ -404,11 +404,11 @@ Partial Public Class FrmMain
         ' Above 1000 ms results are paged. The query gets Step - 1 and DelayMs, and the label
         ' shows Step and Step - 1 + DelayMs, e.g. Step 1001 and DelayMs 1000 show 1001 and 2000.
         If AppData.IntervalMs > 1000 Then
-            GetResultsNavLabel().Text = AppData.Step.ToString() & ResourceStrings.LookupString(1961109537) & (AppData.Step - 1 + AppData.DelayMs).ToString()
+            InfoLabel().Text = AppData.Step.ToString() & ResourceStrings.LookupString(1961109537) & (AppData.Step - 1 + AppData.DelayMs).ToString()
 
             GetToolbarButtonThree().Visible = True
             GetToolbarButtonTwo().Visible = True
-            GetResultsNavLabel().Visible = True
+            InfoLabel().Visible = True
 
             lsSql = AppData.Name & ResourceStrings.LookupString(1961109531) & (AppData.Step - 1).ToString() & ResourceStrings.LookupString(1961127079) & AppData.DelayMs.ToString()
 
@@ -417,7 +417,7 @@ Partial Public Class FrmMain
             lsSql = AppData.Name
             GetToolbarButtonThree().Visible = False
             GetToolbarButtonTwo().Visible = False
-            GetResultsNavLabel().Visible = False
+            InfoLabel().Visible = False
         End If
 
         command = New SQLite.SQLiteCommand(lsSql, AppData.Database)
@@ -570,17 +570,17 @@ Partial Public Class FrmMain
         Else
             If value Then
                 AppData.IsPaused = True
-                GetResultsStateLabel().Text = ResourceStrings.LookupString(1961121161)
-                GetResultsStateLabel().ForeColor = Color.Black
+                WarningLinkLabel().Text = ResourceStrings.LookupString(1961121161)
+                WarningLinkLabel().ForeColor = Color.Black
                 GetRecentSlotOne().Enabled = True
-                GetResultsActionButton().Enabled = True
+                RecentMenuItem().Enabled = True
             Else
                 AppData.IsPaused = False
 
-                GetResultsStateLabel().Text = ResourceStrings.LookupString(1961118144)
-                GetResultsStateLabel().ForeColor = Color.DarkRed
+                WarningLinkLabel().Text = ResourceStrings.LookupString(1961118144)
+                WarningLinkLabel().ForeColor = Color.DarkRed
                 GetRecentSlotOne().Enabled = False
-                GetResultsActionButton().Enabled = False
+                RecentMenuItem().Enabled = False
             End If
         End If
 
@@ -642,11 +642,11 @@ Partial Public Class FrmMain
 
         removeFilterBlocks()
 
-        GetResultsStateLabel().ForeColor = Color.DarkRed
-        GetResultsStateLabel().Text = ResourceStrings.LookupString(1961118144)
+        WarningLinkLabel().ForeColor = Color.DarkRed
+        WarningLinkLabel().Text = ResourceStrings.LookupString(1961118144)
 
         GetRecentSlotOne().Enabled = False
-        GetResultsActionButton().Enabled = False
+        RecentMenuItem().Enabled = False
 
         StatusTextLabel().Text = ResourceStrings.LookupString(1961118765)
         GetStatusLabelOne().Text = ResourceStrings.LookupString(1961129204)
@@ -656,7 +656,7 @@ Partial Public Class FrmMain
 
         GetToolbarButtonThree().Visible = False
         GetToolbarButtonTwo().Visible = False
-        GetResultsNavLabel().Visible = False
+        InfoLabel().Visible = False
 
         AppData.Jobs.Clear()
         AppData.PendingJobs.Clear()

@@ -387,23 +387,23 @@ Partial Public Class FrmMain
 #Region "UNDO / REDO"
 
     Public Sub enableUNDO()
-        Me.mnuUndo.Enabled = True
-        Me.btnUndo.Enabled = True
+        Me.EditItemTwo.Enabled = True
+        Me.RunButton.Enabled = True
     End Sub
 
     Public Sub disableUNDO()
-        Me.mnuUndo.Enabled = False
-        Me.btnUndo.Enabled = False
+        Me.EditItemTwo.Enabled = False
+        Me.RunButton.Enabled = False
     End Sub
 
     Public Sub enableREDO()
         Me.StopButton.Enabled = True
-        Me.btnRedo.Enabled = True
+        Me.EditItemThree.Enabled = True
     End Sub
 
     Public Sub disableREDO()
         Me.StopButton.Enabled = False
-        Me.btnRedo.Enabled = False
+        Me.EditItemThree.Enabled = False
     End Sub
 
     ''' <summary>
@@ -654,7 +654,7 @@ Partial Public Class FrmMain
             AppData.PendingJobs.Clear()
             disableREDO()
             Me.ToolBar.Enabled = False
-            Me.mnuSave.Enabled = False
+            Me.DeleteMenuItem.Enabled = False
         Else
             If AppData.PendingJobs.Count > 0 Then
                 enableREDO()
@@ -663,7 +663,7 @@ Partial Public Class FrmMain
                 enableUNDO()
             End If
             Me.ToolBar.Enabled = True
-            Me.mnuSave.Enabled = True
+            Me.DeleteMenuItem.Enabled = True
         End If
     End Sub
 
@@ -701,7 +701,7 @@ Partial Public Class FrmMain
         ' Both menus are cleared and rebuilt on every opening, so handlers are only attached to
         ' freshly added items.
         Me.GetMenuItemFour.DropDownItems.Clear()
-        Me.addRuleLinesToolStripMenuItem.DropDownItems.Clear()
+        Me.GetMenuItemFive.DropDownItems.Clear()
 
         Dim Counter As Integer = 0
         ' The rule currently selected (SecondIndex) is skipped, so Counter tracks the menu
@@ -712,9 +712,9 @@ Partial Public Class FrmMain
                 Me.GetMenuItemFour.DropDownItems.Add(AppData.ClassRules(x).GetRuleName())
                 Me.GetMenuItemFour.DropDownItems.Item(Counter).Tag = x.ToString()
                 AddHandler Me.GetMenuItemFour.DropDownItems.Item(Counter).Click, AddressOf OnMergeRuleClick
-                Me.addRuleLinesToolStripMenuItem.DropDownItems.Add(AppData.ClassRules(x).GetRuleName())
-                Me.addRuleLinesToolStripMenuItem.DropDownItems.Item(Counter).Tag = x.ToString()
-                AddHandler Me.addRuleLinesToolStripMenuItem.DropDownItems.Item(Counter).Click, AddressOf AppendRuleFromMenu
+                Me.GetMenuItemFive.DropDownItems.Add(AppData.ClassRules(x).GetRuleName())
+                Me.GetMenuItemFive.DropDownItems.Item(Counter).Tag = x.ToString()
+                AddHandler Me.GetMenuItemFive.DropDownItems.Item(Counter).Click, AddressOf AppendRuleFromMenu
                 Counter += 1
             End If
         Next

@@ -1,68 +1,7 @@
 Partial Class FrmMain
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents _statusStripMain As System.Windows.Forms.StatusStrip
-    Private WithEvents _toolStripStatusLabelStatus As System.Windows.Forms.ToolStripStatusLabel
-    Private WithEvents _toolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
-    Private WithEvents _toolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
-    Private WithEvents _toolStripStatusSpecInfo As System.Windows.Forms.ToolStripStatusLabel
-    Private WithEvents _menuStripMain As System.Windows.Forms.MenuStrip
-    Private WithEvents _dateiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItemNewProject As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
-    Private WithEvents _toolStripMenuItemOpen As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-    Private WithEvents _speichernToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _speichernUnterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
-    Private WithEvents _toolStripComboBoxExport As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItemXML As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItemXLS As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
-    Private WithEvents _toolStripMenuItemButtonQuit As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _bearbeitenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents _toolStripMenuItemGenerateTable As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _contextMenuRules As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents _toolStripMenuItemAddRules As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _splitContainer1 As System.Windows.Forms.SplitContainer
-    Private WithEvents _splitContainer2 As System.Windows.Forms.SplitContainer
-    Private WithEvents _tabControlDefinitions As System.Windows.Forms.TabControl
-    Private WithEvents _tabRules As System.Windows.Forms.TabPage
-    Private WithEvents _splitContainerRules As System.Windows.Forms.SplitContainer
     Public WithEvents dataGridViewRules As System.Windows.Forms.DataGridView
-    Private WithEvents _tabResult As System.Windows.Forms.TabPage
-    Private WithEvents _dataGridViewResult As System.Windows.Forms.DataGridView
-    Friend WithEvents _toolStripMainMenu As System.Windows.Forms.ToolStrip
-    Friend WithEvents _toolStripButtonProjectNew As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripButtonProjectOpen As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _toolStripButtonSave As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripButtonSaveAs As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _toolStripButtonUndo As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripButtonRedo As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _toolStripButtonGenerateTable As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _notifyIcon1 As System.Windows.Forms.NotifyIcon
-    Friend WithEvents _saveFileDialogONE As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents _redoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _undoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _hilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents _toolStripRules As System.Windows.Forms.ToolStrip
-    Private WithEvents _toolStripButtonRuleAdd As System.Windows.Forms.ToolStripButton
-    Private WithEvents _toolStripButtonRuleDelete As System.Windows.Forms.ToolStripButton
-    Private WithEvents _toolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Private WithEvents _toolStripButtonRuleDuplicate As System.Windows.Forms.ToolStripButton
-    Private WithEvents _toolStrip4 As System.Windows.Forms.ToolStrip
-    Private WithEvents _toolStripButtonRuleLineAdd As System.Windows.Forms.ToolStripButton
-    Private WithEvents _toolStripButtonRuleLineDel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _toolStripLabelRuleName As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents _toolStripContainer1 As System.Windows.Forms.ToolStripContainer
-    Friend WithEvents _tabAttributes As System.Windows.Forms.TabPage
-    Private WithEvents _splitContainerAttributes As System.Windows.Forms.SplitContainer
     Public WithEvents DataGridViewAttributes As System.Windows.Forms.DataGridView
-    Private WithEvents _toolStrip1 As System.Windows.Forms.ToolStrip
-    Private WithEvents _toolStripButtonAddAttribute As System.Windows.Forms.ToolStripButton
-    Private WithEvents _toolStripButtonDelAttribute As System.Windows.Forms.ToolStripButton
 End Class

@@ -64,6 +64,9 @@ Public NotInheritable Class SwatchPicker
     End Sub
     Public Delegate Sub SelectionChangedHandler(ByVal sender As SwatchPicker, ByVal id As Integer)
     Public Event SelectionChanged As SelectionChangedHandler
+    Public Sub AddSelectionChanged(ByVal handler As SelectionChangedHandler)
+        AddHandler SelectionChanged, handler
+    End Sub
     ''' <summary>
     ''' 0, 1 or 2 for Button1 to Button3. It changes only together with the highlight, so keep the
     ''' two in step.

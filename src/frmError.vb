@@ -3,5 +3,12 @@
 ''' </summary>
 Public Class frmError
 
+    Public Function GetLabelInfotext() As Label
+        Return LabelInfotext
+    End Function
+
+    Public Function GetListBoxObjects() As ListBox
+        Return ListBoxObjects
+    End Function
 
 End Class

@@ -86,4 +86,9 @@ Public NotInheritable Class SourceSet
         End Select
     End Sub
 End Class
+''' <summary>
+''' The type of SourceSet.Options. No export reads or sets options yet, so it has no members.
+''' </summary>
+Public NotInheritable Class ExportOptions
+End Class
 'end classes section.................................................................................

@@ -83,7 +83,7 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : COPY "
 
-    Private Sub CopyRuleLinesToClipboard(sender As Object, e As EventArgs)
+    Private Sub CopyRuleLinesToClipboard(sender As Object, e As EventArgs) Handles GetButtonTwo.Click
         Dim txt As String
         Dim t As Integer
 
@@ -108,7 +108,7 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : PASTE "
 
-    Private Sub PasteLinesFromClipboard(sender As Object, e As EventArgs)
+    Private Sub PasteLinesFromClipboard(sender As Object, e As EventArgs) Handles RuleGridRightButton.Click
         Dim l As Integer
         Dim clp As String()
         Dim c As Integer
@@ -182,7 +182,7 @@ Partial Public Class FrmMain
 
 #Region " UPDATES "
 
-    Private Sub CheckForUpdates(sender As Object, e As EventArgs)
+    Private Sub CheckForUpdates(sender As Object, e As EventArgs) Handles GetMenuItemTwo.Click
         Dim strVersionAvailable As String
 
         strVersionAvailable = FileStore.UpdatesAvailable()
@@ -208,7 +208,7 @@ Partial Public Class FrmMain
 
 #Region " BACKGROUND WORK "
 
-    Private Sub CancelBackgroundWork(sender As Object, e As EventArgs)
+    Private Sub CancelBackgroundWork(sender As Object, e As EventArgs) Handles StatusImageLabel.Click
         StatusImageLabel().Image = Resources2.GetBitmap24()
         StatusImageLabel().Text = ResourceStrings.LookupString(1961111144)
         ' CancelAsync only requests a stop. The button is reset at once, before the worker has
@@ -220,7 +220,7 @@ Partial Public Class FrmMain
 
 #Region " FOCUS ON RULE TEXT "
 
-    Private Sub OnRuleTextKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnRuleTextKeyDown(sender As Object, e As KeyEventArgs) Handles GetNoteBox.KeyDown
         Select Case e.KeyValue
             ' Navigation and modifier keys record nothing. Every other key press records its own
             ' undo entry.
@@ -231,11 +231,11 @@ Partial Public Class FrmMain
         End Select
     End Sub
 
-    Private Sub SaveTextSnapshot(sender As Object, e As EventArgs)
+    Private Sub SaveTextSnapshot(sender As Object, e As EventArgs) Handles GetNoteBox.TextChanged
         AppData.DataFolder = GetNoteBox().Text
     End Sub
 
-    Private Sub InsertDateAndTime(sender As Object, e As EventArgs)
+    Private Sub InsertDateAndTime(sender As Object, e As EventArgs) Handles GetButtonSix.Click
         addUNDO(AppData.SourceKind.TextChangesInSelectedRule)
         ' The selection is collapsed to its start, so the stamp goes in at the caret and selected
         ' text is kept.
@@ -249,16 +249,16 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : CUT COPY PASTE"
 
-    Private Sub CutText(sender As Object, e As EventArgs)
+    Private Sub CutText(sender As Object, e As EventArgs) Handles GetButtonThree.Click
         addUNDO(AppData.SourceKind.TextChangesInSelectedRule)
         GetNoteBox().Cut()
     End Sub
 
-    Private Sub CopyText(sender As Object, e As EventArgs)
+    Private Sub CopyText(sender As Object, e As EventArgs) Handles ButtonFour.Click
         GetNoteBox().Copy()
     End Sub
 
-    Private Sub PasteText(sender As Object, e As EventArgs)
+    Private Sub PasteText(sender As Object, e As EventArgs) Handles GetButtonFive.Click
         addUNDO(AppData.SourceKind.TextChangesInSelectedRule)
         GetNoteBox().Paste()
     End Sub
@@ -267,7 +267,7 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : ENABLEMENT "
 
-    Private Sub UpdateMenuEnablement(sender As Object, e As EventArgs)
+    Private Sub UpdateMenuEnablement(sender As Object, e As EventArgs) Handles GetNoteBox.SelectionChanged
         Dim selTxt As String = Trim(GetNoteBox().SelectedText)
 
         If selTxt.Length > 0 Then
@@ -296,7 +296,7 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : CONTEXT MENU"
 
-    Private Sub BuildContextMenu(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub BuildContextMenu(ByVal sender As Object, ByVal e As MouseEventArgs) Handles GetNoteBox.MouseUp
         Dim mnuContext As ContextMenu
         Dim menuLen As Integer
         Dim selTxt As String
@@ -369,7 +369,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub PopulateRuleDropDown(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PopulateRuleDropDown(ByVal sender As Object, ByVal e As EventArgs) Handles GetRecentDropButtonMain.DropDownOpening
         Dim t As Integer = 0
         Dim selTxt As String = Trim(GetNoteBox().SelectedText)
 
@@ -400,7 +400,7 @@ Partial Public Class FrmMain
 #Region " FIXED CONTEXT MENU : CHANGE RULE LINES "
 
 
-    Private Sub AddSelectionAsRule(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AddSelectionAsRule(ByVal sender As Object, ByVal e As EventArgs) Handles GetButtonSeven.Click
         ' In debug mode no rule is added once five or more pages exist.
         If AppData.IsDebug And AppData.Mode > 4 Then
             MsgBox(ResourceStrings.LookupString(1961122098), MsgBoxStyle.OkOnly)

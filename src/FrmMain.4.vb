@@ -236,7 +236,7 @@ Partial Public Class FrmMain
         Return False
     End Function
 
-    Private Sub OnFilterPanelScroll(ByVal sender As Object, ByVal e As ScrollEventArgs)
+    Private Sub OnFilterPanelScroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles ScrollGrid.Scroll
 
         If e.ScrollOrientation = ScrollOrientation.HorizontalScroll Then
 
@@ -250,7 +250,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnResetFiltersClick(sender As Object, e As EventArgs)
+    Private Sub OnResetFiltersClick(sender As Object, e As EventArgs) Handles GetToolbarButtonFive.Click
         If AppData.IsReady Then Exit Sub
 
         GetToolbarButtonFive().Enabled = False
@@ -279,13 +279,13 @@ Partial Public Class FrmMain
         FillDatagridViewResult(False)
     End Sub
 
-    Private Sub OnUndoClick(sender As Object, e As EventArgs)
+    Private Sub OnUndoClick(sender As Object, e As EventArgs) Handles RunButton.Click, EditItemTwo.Click
 
         doUNREDO(AppData.HistoryDirection.Undo)
 
     End Sub
 
-    Private Sub OnRedoClick(sender As Object, e As EventArgs)
+    Private Sub OnRedoClick(sender As Object, e As EventArgs) Handles StopButton.Click, EditItemThree.Click
 
         doUNREDO(AppData.HistoryDirection.Redo)
 
@@ -297,7 +297,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnSaveClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles GetHelpItemSecond.Click, ExportMenuItem.Click
 
         If AppData.IsReady Then Exit Sub
 
@@ -305,7 +305,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnExportClick(sender As Object, e As EventArgs)
+    Private Sub OnExportClick(sender As Object, e As EventArgs) Handles GetHelpItemThird.Click
 
         If AppData.IsReady Then Exit Sub
 
@@ -313,7 +313,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnAddRuleClick(sender As Object, e As EventArgs)
+    Private Sub OnAddRuleClick(sender As Object, e As EventArgs) Handles GetToolbarButtonFour.Click
 
         ' New rules are made only while AppData.IsPaused is set and AppData.IsReady is not.
         If Not AppData.IsPaused Or AppData.IsReady Then Exit Sub
@@ -535,11 +535,11 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnNewFileClick(sender As Object, e As EventArgs)
+    Private Sub OnNewFileClick(sender As Object, e As EventArgs) Handles NewButton.Click, OpenMenuItem.Click
         CreateNewFile()
     End Sub
 
-    Private Sub OnPreviousPageClick(sender As Object, e As EventArgs)
+    Private Sub OnPreviousPageClick(sender As Object, e As EventArgs) Handles GetToolbarButtonThree.Click
         ' Step 1 is the first page, so there is nothing before it.
         If AppData.[Step] = 1 Or AppData.IsReady Then Exit Sub
         AppData.[Step] -= 1000
@@ -548,7 +548,7 @@ Partial Public Class FrmMain
         FillDatagridViewResult(False)
     End Sub
 
-    Private Sub OnNextPageClick(sender As Object, e As EventArgs)
+    Private Sub OnNextPageClick(sender As Object, e As EventArgs) Handles GetToolbarButtonTwo.Click
         ' Step is the 1-based first row of the page, DelayMs the page size (at most 1000) and
         ' IntervalMs the total row count. Example with 2500 rows: pages start at 1, 1001 and 2001.
         ' The last page gets DelayMs = 2500 - 2001 + 1 = 500, and then 2001 + 500 >= 2500 blocks
@@ -572,7 +572,7 @@ Partial Public Class FrmMain
         Next i
     End Sub
 
-    Private Sub DrawTabHeader(sender As Object, e As DrawItemEventArgs)
+    Private Sub DrawTabHeader(sender As Object, e As DrawItemEventArgs) Handles RulesTabs.DrawItem
 
         Dim g As Graphics = e.Graphics
         Dim thisTab As TabPage = RulesTabs().TabPages(e.Index)
@@ -598,12 +598,12 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnTabSelecting(sender As Object, e As TabControlCancelEventArgs)
+    Private Sub OnTabSelecting(sender As Object, e As TabControlCancelEventArgs) Handles RulesTabs.Selecting
         ' Tab changes are cancelled while AppData.IsReady is set.
         If AppData.IsReady Then e.Cancel = True
     End Sub
 
-    Private Sub SaveCurrentFile(sender As Object, e As EventArgs)
+    Private Sub SaveCurrentFile(sender As Object, e As EventArgs) Handles SaveButton.Click, DeleteMenuItem.Click
 
         ' With no path yet, the dialog asks for one. If it is cancelled, Token stays empty and
         ' nothing is saved.
@@ -723,13 +723,13 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnExitClick(sender As Object, e As EventArgs)
+    Private Sub OnExitClick(sender As Object, e As EventArgs) Handles ImportMenuItem.Click
 
         Application.Exit()
 
     End Sub
 
-    Private Sub DrawTreeNode(sender As Object, e As DrawTreeNodeEventArgs)
+    Private Sub DrawTreeNode(sender As Object, e As DrawTreeNodeEventArgs) Handles GetNodeTree.DrawNode
 
         If (e.State And TreeNodeStates.[Selected]) <> 0 Then
             e.Graphics.FillRectangle(Brushes.CornflowerBlue, e.Bounds)
@@ -741,7 +741,7 @@ Partial Public Class FrmMain
 
         End If
 
-        If e.Node.Index = 1 Then
+        If e.Node.Index = 1 AndAlso e.Node.ForeColor <> Color.AliceBlue Then
             e.Node.ForeColor = Color.AliceBlue
 
         End If
@@ -749,7 +749,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnTreeNodeSelect(sender As Object, e As TreeViewEventArgs)
+    Private Sub OnTreeNodeSelect(sender As Object, e As TreeViewEventArgs) Handles GetNodeTree.AfterSelect
 
         If AppData.IsReady Then Exit Sub
 
@@ -866,7 +866,7 @@ Partial Public Class FrmMain
 
     End Function
 
-    Private Sub OnTreeKeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub OnTreeKeyPress(sender As Object, e As KeyPressEventArgs) Handles GetNodeTree.KeyPress
         ' Only key char 1 is handled. Errors, such as having no selected node, are ignored.
         If e.KeyChar.ToString = Chr(1) Then
 
@@ -891,7 +891,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub UpdateSelectedNodeContext(sender As Object, e As EventArgs)
+    Private Sub UpdateSelectedNodeContext(sender As Object, e As EventArgs) Handles GetNodeTree.Click
 
         ' Same lookup as OnTreeKeyPress, with errors ignored the same way.
         Try

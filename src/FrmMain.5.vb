@@ -85,7 +85,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub AddAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterButton.Click
         Dim iAttribute As Integer
 
 
@@ -177,7 +177,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub RemoveAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RemoveAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles AttributeButtonTwo.Click
 
         If AppData.IsReady Then
             Exit Sub
@@ -508,7 +508,7 @@ Partial Public Class FrmMain
         Return True
     End Function
 
-    Private Sub RemoveValueClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RemoveValueClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RuleGridButton.Click
 
         ' Remove Value from Attribute
 
@@ -580,7 +580,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OpenValueComboBox(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub OpenValueComboBox(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GetRuleGrid.CellClick
         If e.ColumnIndex > 0 AndAlso e.RowIndex >= 0 AndAlso TypeOf GetRuleGrid().Rows(e.RowIndex).Cells(e.ColumnIndex) Is DataGridViewComboBoxCell Then
 
             GetRuleGrid().BeginEdit(True)
@@ -594,7 +594,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub BeginValueEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
+    Private Sub BeginValueEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles GetRuleGrid.CellBeginEdit
 
         If AppData.IsReady Or AppData.CurrentIndex = -1 Then
             e.Cancel = True
@@ -609,7 +609,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub CommitValueCell(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub CommitValueCell(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GetRuleGrid.CellEndEdit
         Dim sValueName As String
         Dim sValueNameOld As String
         Dim sValueDescription As String
@@ -724,7 +724,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub ValidateValueName(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs)
+    Private Sub ValidateValueName(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles GetRuleGrid.CellValidating
         ' Check if Value name has no duplicates
 
         ' Skip value when no valid cell Or no valid attribute Or no attributes
@@ -764,7 +764,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub CancelDirtyValueEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
+    Private Sub CancelDirtyValueEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles GetRuleGrid.RowValidating
         ' For a dirty row, the pending undo entry is dropped and edit mode left before the event
         ' is cancelled.
         If ScrollGrid().IsCurrentRowDirty Then
@@ -777,7 +777,7 @@ Partial Public Class FrmMain
 
 
     '############################################ RULES : EVENTS
-    Private Sub AddRuleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddRuleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionTextButton.Click
         Dim i As Integer
         Dim newName As String
 

@@ -68,7 +68,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub DeleteRuleClick(sender As Object, e As EventArgs)
+    Private Sub DeleteRuleClick(sender As Object, e As EventArgs) Handles SecondButton.Click
 
         ' Nothing is edited while AppData.IsReady is set.
         If AppData.IsReady Then
@@ -146,7 +146,7 @@ Partial Public Class FrmMain
         Return intTotalNumberOfExpectedResults
     End Function
 
-    Private Sub AddRuleClick2(sender As Object, e As EventArgs)
+    Private Sub AddRuleClick2(sender As Object, e As EventArgs) Handles FirstButton.Click
 
         If AppData.IsReady Then
             Exit Sub
@@ -468,7 +468,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub AddRuleLineClick(sender As Object, e As EventArgs)
+    Private Sub AddRuleLineClick(sender As Object, e As EventArgs) Handles FourthButton.Click
 
         If AppData.IsReady Then
             Exit Sub
@@ -506,7 +506,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub DeleteRuleLineClick(sender As Object, e As EventArgs)
+    Private Sub DeleteRuleLineClick(sender As Object, e As EventArgs) Handles FifthButton.Click
 
         Dim intSelectedLineIndex As Integer
 

@@ -140,7 +140,7 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
-    Private Sub OnSaveClick2(sender As Object, e As EventArgs)
+    Private Sub OnSaveClick2(sender As Object, e As EventArgs) Handles DeleteButton.Click, RefreshMenuItem.Click
         ' IsReady is True while StartCalculation's worker runs, so saving and opening are blocked
         ' until OnCalculationCompleted clears it.
         If AppData.IsReady Then
@@ -152,7 +152,7 @@ Partial Public Class FrmMain
         Application.DoEvents()
     End Sub
 
-    Private Sub OnOpenClick(sender As Object, e As EventArgs)
+    Private Sub OnOpenClick(sender As Object, e As EventArgs) Handles OpenButton.Click, SaveMenuItem.Click
         ' Same guard as saving: no opening while results are being generated.
         If AppData.IsReady Then
             Exit Sub

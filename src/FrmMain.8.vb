@@ -509,7 +509,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Starts a calculation only while AppData.IsReady is False.
     ''' </summary>
-    Private Sub RefreshIfEnabled(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshIfEnabled(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitButton.Click, ExitMenuItem.Click, WarningLinkLabel.Click
 
         If AppData.IsReady Then Exit Sub
 
@@ -673,7 +673,7 @@ Partial Public Class FrmMain
     ''' FirstIndex is -1 when no page is current, on the last rule grid row, or when the page has no
     ''' cells. Otherwise it is the row index, and the tree node is shown.
     ''' </summary>
-    Private Sub OnRuleLineCellEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnRuleLineCellEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GetRuleGrid.CellEnter
 
         If AppData.CurrentIndex = -1 Then
             AppData.FirstIndex = -1
@@ -779,7 +779,7 @@ Partial Public Class FrmMain
     ''' modally. If the lookup string is not in UserAppDataPath, LastIndexOf gives -1 and Substring
     ''' throws.
     ''' </summary>
-    Private Sub CheckLicenseOnLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckLicenseOnLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetMenuItemEight.Click
 
         If System.IO.File.Exists(System.Windows.Forms.Application.UserAppDataPath.Substring(0, System.Windows.Forms.Application.UserAppDataPath.LastIndexOf(ResourceStrings.LookupString(1961124929))) & ResourceStrings.LookupString(1961124921) & System.Windows.Forms.Application.ProductName & ResourceStrings.LookupString(1961124905)) Then
             FileStore.OpenLocalLicense()

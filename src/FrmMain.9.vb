@@ -371,7 +371,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnExportExcelClick(e As Object, f As EventArgs)
+    Private Sub OnExportExcelClick(e As Object, f As EventArgs) Handles AboutMenuItem.Click
 
         ' Export is ignored while edit mode is on.
         If AppData.IsReady Then
@@ -669,7 +669,7 @@ Partial Public Class FrmMain
 
 #End Region
 
-    Private Sub OnBugzillaExportClick(sender As Object, e As EventArgs)
+    Private Sub OnBugzillaExportClick(sender As Object, e As EventArgs) Handles GetToolItemTwo.Click, GetMenuItemThree.Click
         If AppData.IsReady Then
             Return
         End If
@@ -677,7 +677,7 @@ Partial Public Class FrmMain
         expBugzilla.ShowDialog()
     End Sub
 
-    Private Sub OnZetaExportClick(sender As Object, e As EventArgs)
+    Private Sub OnZetaExportClick(sender As Object, e As EventArgs) Handles GetToolItemThree.Click, RecentMenuItemLast.Click
         If AppData.IsReady Then
             Return
         End If
@@ -685,12 +685,12 @@ Partial Public Class FrmMain
         expZETA.ShowDialog()
     End Sub
 
-    Private Sub OnInfoClick(sender As Object, e As EventArgs)
+    Private Sub OnInfoClick(sender As Object, e As EventArgs) Handles GetHelpItemFirst.Click
         Dim frmContact As New frmInfo
         frmContact.ShowDialog()
     End Sub
 
-    Private Sub OnMergeMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMergeMenuOpening(ByVal sender As Object, ByVal e As EventArgs) Handles GetTemplateDropButton.DropDownOpening
 
         ' With fewer than two rules there is nothing to merge with. The menus are then left as
         ' they were, not cleared.

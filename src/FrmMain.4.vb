@@ -733,11 +733,11 @@ Partial Public Class FrmMain
 
         If (e.State And TreeNodeStates.[Selected]) <> 0 Then
             e.Graphics.FillRectangle(Brushes.CornflowerBlue, e.Bounds)
-            TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, e.Bounds, Color.White, Color.Empty, TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, e.Node.TreeView.Font), e.Bounds, Color.White, Color.Empty, TextFormatFlags.VerticalCenter)
 
         Else
             e.Graphics.FillRectangle(Brushes.WhiteSmoke, e.Bounds)
-            TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, e.Node.TreeView.Font), e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
 
         End If
 

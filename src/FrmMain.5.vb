@@ -616,6 +616,12 @@ Partial Public Class FrmMain
 
         Dim undoObject As AppData.NameValue
 
+        ' Mono commits a typed new row only after CellEndEdit, and a new row's cells read Nothing
+        ' until then, so the new row is read once the grid is done (sender is then the form).
+        If sender IsNot Me AndAlso GetRuleGrid().Rows(e.RowIndex).IsNewRow Then
+            BeginInvoke(New MethodInvoker(Sub() CommitValueCell(Me, e)))
+            Exit Sub
+        End If
 
         GetRuleGrid().Rows(e.RowIndex).ErrorText = String.Empty
         setEditMode(False)

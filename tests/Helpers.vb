@@ -38,12 +38,45 @@ End Class
 Public MustInherit Class MainFormTest
 
     Protected Main As FrmMain
+    Private _uncaught As Exception
+
+    Private Sub Uncaught(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        If _uncaught Is Nothing Then _uncaught = e.Exception
+    End Sub
 
     <SetUp>
     Public Sub ShowMainForm()
+        _uncaught = Nothing
+        AddHandler Application.ThreadException, AddressOf Uncaught
         Main = Global.ONE.My.Forms.FrmMain
         Main.Show()
+        ' Mono makes the form's BindingContext on first use, which ends the edit that asked for it
+        ' (the first combo cell a user opens); made here, every combo edit of a test opens.
+        Dim unused = Main.BindingContext
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Types into a grid cell as a user does: selects it, begins the edit, types and ends it.
+    ''' </summary>
+    Protected Sub TypeInCell(grid As DataGridView, column As Integer, row As Integer, text As String)
+        grid.CurrentCell = grid(column, row)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        grid.NotifyCurrentCellDirty(True)
+        grid.EndEdit()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Adds an attribute with the given values through the attributes and values grids.
+    ''' </summary>
+    Protected Sub AddAttributeWithValues(ParamArray values As String())
+        Main.RulesTabs.SelectTab(1)
+        Main.FilterButton.PerformClick()
+        For Each value As String In values
+            TypeInCell(Main.GetRuleGrid, 0, Main.GetRuleGrid.Rows.Count - 1, value)
+        Next
     End Sub
 
     <TearDown>
@@ -53,6 +86,8 @@ Public MustInherit Class MainFormTest
         Main.Close()
         Main.Dispose()
         Application.DoEvents()
+        RemoveHandler Application.ThreadException, AddressOf Uncaught
+        If _uncaught IsNot Nothing Then Assert.Fail("Uncaught in an event: " & _uncaught.ToString())
     End Sub
 
 End Class

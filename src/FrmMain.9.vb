@@ -667,6 +667,16 @@ Partial Public Class FrmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono leaves a cell's edit on Escape without raising CellEndEdit, which would keep the form in
+    ''' edit mode. It removes the editing control then, so that ends the form's edit mode as well.
+    ''' </summary>
+    Private Sub OnEditingControlRemoved(sender As Object, e As ControlEventArgs) Handles DataGridViewAttributes.ControlRemoved, GetRuleGrid.ControlRemoved, dataGridViewRules.ControlRemoved, dataGridViewRuleLines.ControlRemoved
+        If AppData.IsReady AndAlso TypeOf e.Control Is IDataGridViewEditingControl AndAlso Not DirectCast(sender, DataGridView).IsCurrentCellInEditMode Then
+            setEditMode(False)
+        End If
+    End Sub
+
 #End Region
 
     Private Sub OnBugzillaExportClick(sender As Object, e As EventArgs) Handles GetToolItemTwo.Click, GetMenuItemThree.Click

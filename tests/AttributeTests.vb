@@ -100,6 +100,18 @@ Public Class AttributeTests
     End Sub
 
     <Test>
+    Public Sub CancelledEditLeavesEditMode()
+        AddAttributeWithValues("low")
+        Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(0, 0)
+        Main.DataGridViewAttributes.BeginEdit(True)
+        Assert.IsFalse(Main.ToolBar.Enabled)
+        Main.DataGridViewAttributes.CancelEdit()
+        Assert.IsTrue(Main.ToolBar.Enabled)
+        Main.RulesTabs.SelectTab(2)
+        Assert.AreEqual(2, Main.RulesTabs.SelectedIndex)
+    End Sub
+
+    <Test>
     Public Sub TrialModeStopsTheSixthAttribute()
         Using watcher As New DialogWatcher()
             For i As Integer = 1 To 6

@@ -58,6 +58,7 @@ Public Class NotesTests
         TypeAndSelect(Main.GetNoteBox.Text, "Timeout")
         Main.GetRecentDropButtonMain.ShowDropDown()
         Main.GetRecentDropButtonMain.DropDownItems(0).PerformClick()
+        Main.GetRecentDropButtonMain.HideDropDown()
         Assert.AreEqual("Timeout", Main.GetNodeTree.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Text)
         Main.RulesTabs.SelectTab(1)
         Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(0, 0)

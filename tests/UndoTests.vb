@@ -1,0 +1,77 @@
+Public Class UndoTests
+    Inherits MainFormTest
+
+    Private Function AttributeNodes() As TreeNodeCollection
+        Return Main.GetNodeTree.Nodes(0).Nodes(0).Nodes
+    End Function
+
+    <Test>
+    Public Sub UndoesAndRedoesAttributesWithTheirRename()
+        AddAttributeWithValues()
+        AddAttributeWithValues()
+        TypeInCell(Main.DataGridViewAttributes, 0, 1, "PIN")
+        Main.RunButton.PerformClick()
+        Assert.AreNotEqual("PIN", AppData.Pages(1).GetName())
+        Main.RunButton.PerformClick()
+        Assert.AreEqual(1, AttributeNodes.Count)
+        Assert.AreEqual(1, Main.DataGridViewAttributes.Rows.Count)
+        Main.StopButton.PerformClick()
+        Main.StopButton.PerformClick()
+        Assert.AreEqual("PIN", AttributeNodes(1).Text)
+        Assert.IsFalse(Main.StopButton.Enabled)
+    End Sub
+
+    <Test>
+    Public Sub UndoesValuesAndTheirRemoval()
+        AddAttributeWithValues("low", "high")
+        Main.GetRuleGrid.CurrentCell = Main.GetRuleGrid(0, 0)
+        Main.RuleGridButton.PerformClick()
+        Assert.AreEqual(1, AttributeNodes(0).Nodes.Count)
+        Main.EditItemTwo.PerformClick()
+        Assert.AreEqual(2, AttributeNodes(0).Nodes.Count)
+        Main.EditItemTwo.PerformClick()
+        Assert.AreEqual("low", AttributeNodes(0).Nodes(0).Text)
+        Assert.AreEqual(1, AppData.Pages(0).GetValueCount())
+        Assert.AreEqual(2, Main.GetRuleGrid.Rows.Count)
+    End Sub
+
+    <Test>
+    Public Sub UndoesRulesAndANewEditEmptiesRedo()
+        AddAttributeWithValues("low")
+        Main.RulesTabs.SelectTab(2)
+        Main.FirstButton.PerformClick()
+        Main.RunButton.PerformClick()
+        Assert.AreEqual(0, AppData.ClassRules.Count)
+        Assert.AreEqual(0, Main.dataGridViewRules.Rows.Count)
+        Assert.IsTrue(Main.StopButton.Enabled)
+        Main.FirstButton.PerformClick()
+        Assert.IsFalse(Main.StopButton.Enabled)
+        Assert.IsFalse(Main.EditItemThree.Enabled)
+    End Sub
+
+    <Test>
+    Public Sub UndoesAndRedoesRuleLines()
+        AddAttributeWithValues("low")
+        Main.RulesTabs.SelectTab(2)
+        Main.FirstButton.PerformClick()
+        Main.FourthButton.PerformClick()
+        Assert.AreEqual(2, AppData.ClassRules(0).GetNumberOfRuleLines())
+        Main.RunButton.PerformClick()
+        Assert.AreEqual(1, AppData.ClassRules(0).GetNumberOfRuleLines())
+        Assert.AreEqual(1, Main.dataGridViewRuleLines.Rows.Count)
+        Main.EditItemThree.PerformClick()
+        Assert.AreEqual(2, Main.GetNodeTree.Nodes(0).Nodes(1).Nodes(0).Nodes.Count)
+    End Sub
+
+    <Test>
+    Public Sub UndoesNotes()
+        Main.GetNoteBox.Text = "Login"
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.GetNoteBox, {New KeyEventArgs(Keys.S)})
+        Main.GetNoteBox.Text = "Logins"
+        Main.RunButton.PerformClick()
+        Assert.AreEqual("Login", Main.GetNoteBox.Text)
+        Main.StopButton.PerformClick()
+        Assert.AreEqual("Logins", Main.GetNoteBox.Text)
+    End Sub
+
+End Class

@@ -27,6 +27,19 @@ Public NotInheritable Class DialogWatcher
         Next
     End Sub
 
+    ''' <summary>
+    ''' For OnDialog: types the path into Mono's file dialog and presses its Save or Open button;
+    ''' other dialogs are left to Answer.
+    ''' </summary>
+    Public Shared Function TypesFileName(path As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim name = dialog.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                   If name Is Nothing Then Return
+                   name.Text = path
+                   dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+               End Sub
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
     End Sub

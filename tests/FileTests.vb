@@ -1,0 +1,119 @@
+Public Class FileTests
+    Inherits MainFormTest
+
+    Private _folder As String
+
+    <SetUp>
+    Public Sub MakeFolder()
+        _folder = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(_folder)
+    End Sub
+
+    <TearDown>
+    Public Sub RemoveFolder()
+        For Each file As String In IO.Directory.GetFiles(_folder)
+            IO.File.SetAttributes(file, IO.FileAttributes.Normal)
+        Next
+        IO.Directory.Delete(_folder, True)
+    End Sub
+
+    Friend Shared Function IsSqlite(path As String) As Boolean
+        Dim head = IO.File.ReadAllBytes(path).Take(15).ToArray()
+        Return Text.Encoding.ASCII.GetString(head) = "SQLite format 3"
+    End Function
+
+    <Test>
+    Public Sub SaveAsksForTheNameOnceThenWritesTheEncryptedFile()
+        Dim target = IO.Path.Combine(_folder, "login.one")
+        Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(target)}
+            Main.SaveButton.PerformClick()
+            Assert.IsTrue(IO.File.Exists(target))
+            Dim first = IO.File.ReadAllBytes(target)
+            Dim asked = watcher.Captions.Count
+            Main.SaveButton.PerformClick()
+            CollectionAssert.DoesNotContain(watcher.Captions.Skip(asked), "Regelbestand opslaan")
+            CollectionAssert.AreNotEqual(first, IO.File.ReadAllBytes(target))
+        End Using
+        Assert.IsFalse(IsSqlite(target))
+        Assert.AreEqual(target, AppData.Token)
+        Assert.IsFalse(AppData.IsOnline)
+    End Sub
+
+    <Test>
+    Public Sub SaveAsAsksForTheName()
+        Dim target = IO.Path.Combine(_folder, "copy.one")
+        Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(target)}
+            Main.DeleteButton.PerformClick()
+            CollectionAssert.Contains(watcher.Captions, "Regelbestand opslaan")
+        End Using
+        Assert.IsTrue(IO.File.Exists(target))
+    End Sub
+
+    <Test>
+    Public Sub ReadOnlyTargetIsRefused()
+        Dim target = IO.Path.Combine(_folder, "locked.one")
+        IO.File.WriteAllText(target, "")
+        IO.File.SetAttributes(target, IO.FileAttributes.ReadOnly)
+        AppData.Token = target
+        Using watcher As New DialogWatcher()
+            Main.SaveButton.PerformClick()
+            CollectionAssert.AreEqual({"Kan bestand niet opslaan!"}, watcher.Captions)
+        End Using
+        Assert.AreEqual(0, New IO.FileInfo(target).Length)
+    End Sub
+
+    <Test>
+    Public Sub NewAsksFirstWhenWorkIsUnsaved()
+        AddAttributeWithValues("low")
+        Using watcher As New DialogWatcher With {.Answer = DialogResult.No}
+            Main.NewButton.PerformClick()
+            Assert.AreEqual(1, AppData.Pages.Count)
+            watcher.Answer = DialogResult.Yes
+            Main.OpenMenuItem.PerformClick()
+            CollectionAssert.AreEqual({"NIEUW", "NIEUW"}, watcher.Captions)
+        End Using
+        Assert.AreEqual(0, AppData.Pages.Count)
+        Assert.AreEqual(0, Main.GetNodeTree.Nodes(0).Nodes(0).Nodes.Count)
+    End Sub
+
+    <Test>
+    Public Sub CloseAsksFirstWhenWorkIsUnsaved()
+        AddAttributeWithValues("low")
+        Dim working = AppData.TempPath
+        Using watcher As New DialogWatcher With {.Answer = DialogResult.No}
+            Main.Close()
+            Assert.IsTrue(Main.Visible)
+            watcher.Answer = DialogResult.Yes
+            Main.Close()
+            Assert.AreEqual(2, watcher.Captions.Count)
+        End Using
+        Assert.IsFalse(Main.Visible)
+        Assert.IsFalse(IO.File.Exists(working))
+    End Sub
+
+End Class
+
+Public Class CipherTests
+
+    <Test>
+    Public Sub CipherGivesTheWorkingFileBackByteForByte()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        Dim working = IO.Path.Combine(folder, "working.db")
+        Using db As New Data.SQLite.SQLiteConnection("Data Source=" & working)
+            db.Open()
+            Using command As New Data.SQLite.SQLiteCommand("CREATE TABLE t (a TEXT); INSERT INTO t VALUES ('PIN')", db)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim saved = IO.Path.Combine(folder, "project.one")
+        FileStore.doCrypt(New IO.FileInfo(working), saved)
+        Assert.IsFalse(FileTests.IsSqlite(saved))
+        AppData.TempPath = IO.Path.Combine(folder, "opened.db")
+        FileStore.DecryptFile(New IO.FileInfo(saved))
+        CollectionAssert.AreEqual(IO.File.ReadAllBytes(working), IO.File.ReadAllBytes(AppData.TempPath))
+        Assert.Throws(Of IO.InvalidDataException)(Sub() FileStore.DecryptFile(New IO.FileInfo(working)))
+        IO.Directory.Delete(folder, True)
+    End Sub
+
+End Class

@@ -1,0 +1,48 @@
+Public Class ResultTests
+    Inherits MainFormTest
+
+    <Test>
+    Public Sub GenerateRefusesMissingValuesAndIncompleteRules()
+        Using watcher As New DialogWatcher()
+            Main.ExitButton.PerformClick()
+            AddAttributeWithValues()
+            Main.ExitMenuItem.PerformClick()
+            TypeInCell(Main.GetRuleGrid, 0, 0, "low")
+            Main.RulesTabs.SelectTab(2)
+            Main.FirstButton.PerformClick()
+            Main.WarningLinkLabel.PerformClick()
+            CollectionAssert.AreEqual({ResourceStrings.LookupString(1961122607), ResourceStrings.LookupString(1961121124) & AppData.Pages(0).GetName() & ResourceStrings.LookupString(1961121064), ResourceStrings.LookupString(1961121053)}, watcher.Messages)
+            CollectionAssert.AreEqual(Enumerable.Repeat(ResourceStrings.LookupString(1961121159), 3), watcher.Captions)
+        End Using
+        Assert.AreEqual(2, Main.RulesTabs.SelectedIndex)
+        Assert.IsFalse(AppData.IsReady)
+    End Sub
+
+    <Test>
+    Public Sub GenerateStartsTheWorkerAndItsFailureGivesTheFormBack()
+        AddAttributeWithValues("low", "high")
+        Using watcher As New DialogWatcher()
+            Main.ExitButton.PerformClick()
+            Assert.AreEqual(3, Main.RulesTabs.SelectedIndex)
+            Assert.IsTrue(Main.StatusImageLabel.Visible)
+            Assert.AreEqual(ResourceStrings.LookupString(1961120928), Main.StatusImageLabel.Text)
+            Assert.IsTrue(Main.StatusProgressBar.Visible)
+            Main.RulesTabs.SelectTab(0)
+            Assert.AreEqual(3, Main.RulesTabs.SelectedIndex)
+            Dim waited = Stopwatch.StartNew()
+            While AppData.IsReady AndAlso waited.Elapsed.TotalSeconds < 20
+                Application.DoEvents()
+            End While
+            CollectionAssert.AreEqual({ResourceStrings.LookupString(1961109602)}, watcher.Messages)
+            CollectionAssert.AreEqual({ResourceStrings.LookupString(1961123843)}, watcher.Captions)
+        End Using
+        Assert.IsFalse(Main.StatusImageLabel.Visible)
+        Assert.IsTrue(Main.GetToolStripTwo.Visible)
+        Assert.AreEqual(Cursors.Default, Main.Cursor)
+        Assert.IsFalse(Application.UseWaitCursor)
+        Assert.IsFalse(Main.GetRecentSlotOne.Enabled)
+        Main.RulesTabs.SelectTab(0)
+        Assert.AreEqual(0, Main.RulesTabs.SelectedIndex)
+    End Sub
+
+End Class

@@ -9,6 +9,18 @@ Public Class AttributeTests
         Return Main.GetRuleGrid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
     End Function
 
+    ''' <summary>
+    ''' An attribute with the values "low" and "high", and a rule whose line uses "high".
+    ''' </summary>
+    Private Sub AddAttributeUsedByARule()
+        AddAttributeWithValues("low", "high")
+        Main.RulesTabs.SelectTab(2)
+        Main.FirstButton.PerformClick()
+        Main.dataGridViewRuleLines(1, 0).Value = AppData.Pages(0).GetName()
+        Main.dataGridViewRuleLines(3, 0).Value = "high"
+        Main.RulesTabs.SelectTab(1)
+    End Sub
+
     <Test>
     Public Sub AddsAttributesWithValuesAndDescription()
         AddAttributeWithValues()
@@ -43,10 +55,7 @@ Public Class AttributeTests
     <Test>
     Public Sub SetsFilterTypeAndText()
         AddAttributeWithValues("low")
-        Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(1, 0)
-        Main.DataGridViewAttributes.BeginEdit(True)
-        CType(Main.DataGridViewAttributes.EditingControl, ComboBox).SelectedIndex = 2
-        Application.DoEvents()
+        PickInCell(Main.DataGridViewAttributes, 1, 0, 2)
         TypeInCell(Main.DataGridViewAttributes, 2, 0, "only weekdays")
         Assert.AreEqual(2, AppData.Pages(0).GetFilterType())
         Assert.AreEqual("only weekdays", AppData.Pages(0).GetFilterString())
@@ -54,12 +63,7 @@ Public Class AttributeTests
 
     <Test>
     Public Sub RenamesFollowIntoRuleLines()
-        AddAttributeWithValues("low", "high")
-        Main.RulesTabs.SelectTab(2)
-        Main.FirstButton.PerformClick()
-        Main.dataGridViewRuleLines(1, 0).Value = AppData.Pages(0).GetName()
-        Main.dataGridViewRuleLines(3, 0).Value = "high"
-        Main.RulesTabs.SelectTab(1)
+        AddAttributeUsedByARule()
         TypeInCell(Main.DataGridViewAttributes, 0, 0, "PIN")
         Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(0, 0)
         TypeInCell(Main.GetRuleGrid, 0, 1, "higher")
@@ -69,12 +73,7 @@ Public Class AttributeTests
 
     <Test>
     Public Sub RemovingWhatARuleUsesIsRefused()
-        AddAttributeWithValues("low", "high")
-        Main.RulesTabs.SelectTab(2)
-        Main.FirstButton.PerformClick()
-        Main.dataGridViewRuleLines(1, 0).Value = AppData.Pages(0).GetName()
-        Main.dataGridViewRuleLines(3, 0).Value = "high"
-        Main.RulesTabs.SelectTab(1)
+        AddAttributeUsedByARule()
         Dim listed As New List(Of String)
         Using watcher As New DialogWatcher With {.OnDialog = Sub(d) listed.AddRange(CType(d, frmError).GetListBoxObjects().Items.Cast(Of String)())}
             Main.GetRuleGrid.CurrentCell = Main.GetRuleGrid(0, 1)

@@ -82,6 +82,16 @@ Public MustInherit Class MainFormTest
     End Sub
 
     ''' <summary>
+    ''' Opens a combo cell and picks the item at index, as a user does.
+    ''' </summary>
+    Protected Sub PickInCell(grid As DataGridView, column As Integer, row As Integer, index As Integer)
+        grid.CurrentCell = grid(column, row)
+        grid.BeginEdit(True)
+        CType(grid.EditingControl, ComboBox).SelectedIndex = index
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' Adds an attribute with the given values through the attributes and values grids.
     ''' </summary>
     Protected Sub AddAttributeWithValues(ParamArray values As String())

@@ -57,10 +57,7 @@ Public Class RuleTests
     <Test>
     Public Sub SetsActionAndInformation()
         AddRuleToProject()
-        Main.dataGridViewRules.CurrentCell = Main.dataGridViewRules(1, 0)
-        Main.dataGridViewRules.BeginEdit(True)
-        CType(Main.dataGridViewRules.EditingControl, ComboBox).SelectedIndex = 1
-        Application.DoEvents()
+        PickInCell(Main.dataGridViewRules, 1, 0, 1)
         TypeInCell(Main.dataGridViewRules, 2, 0, "login fails")
         Assert.AreEqual(0, AppData.ClassRules(0).GetAction())
         Assert.AreEqual("login fails", AppData.ClassRules(0).GetInformation())

@@ -19,7 +19,7 @@ Public Class frmInfo
     End Sub
 
     Private Sub WebsiteLinkLabel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebsiteLinkLabel.Click
-        System.Diagnostics.Process.Start(ResourceStrings.LookupString(1961125274))
+        OpenAddress(ResourceStrings.LookupString(1961125274))
 
     End Sub
 
@@ -27,13 +27,25 @@ Public Class frmInfo
     ''' One handler serves both the support and the forum labels.
     ''' </summary>
     Private Sub SupportLinkLabel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SupportLinkLabel.Click, ForumLinkLabel.Click
-        System.Diagnostics.Process.Start(ResourceStrings.LookupString(1961125250))
+        OpenAddress(ResourceStrings.LookupString(1961125250))
     End Sub
 
     ''' <summary>
     ''' Uses the same lookup key as the support handler.
     ''' </summary>
     Private Sub EmailLinkLabel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EmailLinkLabel.Click
-        System.Diagnostics.Process.Start(ResourceStrings.LookupString(1961125250))
+        OpenAddress(ResourceStrings.LookupString(1961125250))
+    End Sub
+
+    ''' <summary>
+    ''' Opens the address in the browser. On Linux, Mono's Process.Start(address) throws instead of
+    ''' starting xdg-open, so there xdg-open is started by name.
+    ''' </summary>
+    Private Sub OpenAddress(ByVal address As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", address)
+        Else
+            System.Diagnostics.Process.Start(address)
+        End If
     End Sub
 End Class

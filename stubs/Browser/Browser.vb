@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Stand-in for the browser. Installed as an executable named xdg-open first on PATH, it is what
-''' Process.Start(address) runs under Mono on Linux; it opens nothing and adds the address it is
-''' given as a line to addresses.txt beside itself.
+''' the Info dialog's links start on Linux; it opens nothing and adds the address it is given as a
+''' line to addresses.txt beside itself.
 ''' </summary>
 Module Browser
 

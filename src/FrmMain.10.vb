@@ -296,7 +296,8 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : CONTEXT MENU"
 
-    Private Sub BuildContextMenu(ByVal sender As Object, ByVal e As MouseEventArgs) Handles GetNoteBox.MouseUp
+    ' Built on MouseDown: Mono shows the box's ContextMenu before it raises MouseUp.
+    Private Sub BuildContextMenu(ByVal sender As Object, ByVal e As MouseEventArgs) Handles GetNoteBox.MouseDown
         Dim mnuContext As ContextMenu
         Dim menuLen As Integer
         Dim selTxt As String

@@ -241,7 +241,10 @@ Partial Public Class FrmMain
         AppData.Pages.RemoveAt(i)
         GetNodeTree().Nodes(0).Nodes(0).Nodes(i).Remove()
 
-        ' Update DataGridView 
+        ' Update DataGridView. With no current cell, Mono enters no row while removing this one
+        ' (OnRuleCellSelected would read it in the already shortened Pages), and the row selected
+        ' below is entered, which shows its values.
+        DataGridViewAttributes.CurrentCell = Nothing
         DataGridViewAttributes.Rows.RemoveAt(i)
 
         If AppData.Mode > 0 Then
@@ -618,8 +621,13 @@ Partial Public Class FrmMain
 
         ' Mono commits a typed new row only after CellEndEdit, and a new row's cells read Nothing
         ' until then, so the new row is read once the grid is done (sender is then the form).
+        ' Until then no tree node is shown, since the cell entered by Tab has none yet.
         If sender IsNot Me AndAlso GetRuleGrid().Rows(e.RowIndex).IsNewRow Then
-            BeginInvoke(New MethodInvoker(Sub() CommitValueCell(Me, e)))
+            _suppressSelectionEvents = True
+            BeginInvoke(New MethodInvoker(Sub()
+                                              _suppressSelectionEvents = False
+                                              CommitValueCell(Me, e)
+                                          End Sub))
             Exit Sub
         End If
 
@@ -749,9 +757,11 @@ Partial Public Class FrmMain
 
 
         ' An empty name cancels the edit instead of showing an error, leaving the stored value
-        ' unchanged.
+        ' unchanged. Mono would still store the empty text after CancelEdit unless e.Cancel is set;
+        ' the edit has ended all the same.
         If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
             GetRuleGrid().CancelEdit()
+            e.Cancel = True
             Exit Sub
         End If
 

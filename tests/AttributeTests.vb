@@ -45,6 +45,46 @@ Public Class AttributeTests
     End Sub
 
     <Test>
+    Public Sub RemovesAnAttributeAndSelectsThePreviousOne()
+        AddAttributeWithValues("a")
+        AddAttributeWithValues("b")
+        AddAttributeWithValues("c")
+        Dim kept = {AppData.Pages(0).GetName(), AppData.Pages(2).GetName()}
+        Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(0, 1)
+        Main.AttributeButtonTwo.PerformClick()
+        Application.DoEvents()
+        CollectionAssert.AreEqual(kept, AppData.Pages.Select(Function(p) p.GetName()))
+        CollectionAssert.AreEqual(kept, Main.GetNodeTree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        CollectionAssert.AreEqual(kept, Main.DataGridViewAttributes.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value))
+        Assert.AreEqual(0, Main.DataGridViewAttributes.CurrentRow.Index)
+        CollectionAssert.AreEqual({"a"}, ValueRows())
+    End Sub
+
+    <Test>
+    Public Sub TabAfterANewValueAddsItAndMovesOn()
+        AddAttributeWithValues("low")
+        Dim grid = Main.GetRuleGrid
+        grid.CurrentCell = grid(0, 1)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "high"
+        grid.NotifyCurrentCellDirty(True)
+        GetType(Control).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {Keys.Tab})
+        Application.DoEvents()
+        CollectionAssert.AreEqual({"low", "high"}, ValueNodes(0))
+        Assert.AreEqual("high", AppData.Pages(0).GetValue(1).Key)
+        Assert.AreEqual(1, grid.CurrentCell.ColumnIndex)
+    End Sub
+
+    <Test>
+    Public Sub EmptyValueNameKeepsTheOldName()
+        AddAttributeWithValues("low", "high")
+        TypeInCell(Main.GetRuleGrid, 0, 0, "")
+        CollectionAssert.AreEqual({"low", "high"}, ValueNodes(0))
+        CollectionAssert.AreEqual({"low", "high"}, ValueRows())
+        Assert.AreEqual("low", AppData.Pages(0).GetValue(0).Key)
+    End Sub
+
+    <Test>
     Public Sub DuplicateValueNameIsRefused()
         AddAttributeWithValues("low", "high")
         TypeInCell(Main.GetRuleGrid, 0, 1, "low")

@@ -10,8 +10,25 @@ Public Class NotesTests
         Application.DoEvents()
     End Sub
 
-    Private Sub RightClickNotes()
-        GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.GetNoteBox, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+    ''' <summary>
+    ''' Right-clicks the notes with the mouse's messages (Mono shows the box's ContextMenu between
+    ''' button down and up). The menu's own message loop then clicks the item of the menu shown
+    ''' and closes it; with no menu shown it does nothing.
+    ''' </summary>
+    Private Sub RightClickNotes(item As Integer)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim shown As ContextMenu = Nothing, clicking As Boolean = True
+        Main.BeginInvoke(New MethodInvoker(Sub()
+                                               If Not clicking Then Return
+                                               shown = Main.GetNoteBox.ContextMenu
+                                               shown.MenuItems(item).PerformClick()
+                                               GetType(ContextMenu).GetMethod("Hide", flags).Invoke(shown, Nothing)
+                                           End Sub))
+        For Each mouseMessage As Integer In {&H204, &H205}
+            GetType(Control).GetMethod("WndProc", flags).Invoke(Main.GetNoteBox, {Message.Create(Main.GetNoteBox.Handle, mouseMessage, New IntPtr(2), New IntPtr(5 << 16 Or 5))})
+        Next
+        clicking = False
+        Assert.IsNotNull(shown, "No menu was shown.")
     End Sub
 
     <Test>
@@ -69,11 +86,9 @@ Public Class NotesTests
     <Test>
     Public Sub ContextMenuMakesAttributeAndValue()
         TypeAndSelect("Login with PIN" & vbLf & "Timeout", "PIN")
-        RightClickNotes()
-        Main.GetNoteBox.ContextMenu.MenuItems(6).PerformClick()
+        RightClickNotes(6)
         TypeAndSelect(Main.GetNoteBox.Text, "Timeout")
-        RightClickNotes()
-        Main.GetNoteBox.ContextMenu.MenuItems(8).PerformClick()
+        RightClickNotes(8)
         Assert.AreEqual("PIN", AppData.Pages(0).GetName())
         Assert.AreEqual("Timeout", AppData.Pages(0).GetValue(0).Key)
     End Sub

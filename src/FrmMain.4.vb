@@ -631,8 +631,14 @@ Partial Public Class FrmMain
 
             Try
                 ' If the existing file cannot be deleted, nothing is written and the old file
-                ' stays as it was.
+                ' stays as it was. If writing fails, the form comes back with the same message.
                 File.Delete(AppData.Token)
+
+                File.Copy(AppData.TempPath, AppData.TempPath & ".delete", True)
+                Dim fi As New FileInfo(AppData.TempPath & ".delete")
+                'ONECrypt
+                FileStore.doCrypt(fi, AppData.Token)
+                File.Delete(AppData.TempPath & ".delete")
             Catch
                 Enabled = True
                 Application.UseWaitCursor = False
@@ -641,12 +647,6 @@ Partial Public Class FrmMain
                 MsgBox("Schrijfrechten van bestand veranderd." & vbCrLf & "Onmogelijk opslaan.", MsgBoxStyle.Critical, "Kan bestand niet opslaan!")
                 Exit Sub
             End Try
-
-            File.Copy(AppData.TempPath, AppData.TempPath & ".delete")
-            Dim fi As New FileInfo(AppData.TempPath & ".delete")
-            'ONECrypt
-            FileStore.doCrypt(fi, AppData.Token)
-            File.Delete(AppData.TempPath & ".delete")
             Enabled = True
             Application.UseWaitCursor = False
             Cursor = Cursors.Default
@@ -688,17 +688,17 @@ Partial Public Class FrmMain
                 Application.DoEvents()
 
                 Enabled = False
-                ' Token is set before writing, so later saves through SaveCurrentFile go straight
-                ' to this path.
-                AppData.Token = dialog.FileName
 
                 RunValidationWorker()
 
                 'na saven, file weer encrypten, onecrypt!!!
-                File.Copy(AppData.TempPath, AppData.TempPath & ".delete")
+                File.Copy(AppData.TempPath, AppData.TempPath & ".delete", True)
                 Dim fi As New FileInfo(AppData.TempPath & ".delete")
                 FileStore.doCrypt(fi, dialog.FileName)
                 File.Delete(AppData.TempPath & ".delete")
+                ' Token is set once the file is written, so later saves through SaveCurrentFile
+                ' go straight to this path.
+                AppData.Token = dialog.FileName
 
                 ' With andOpen set, the file just saved is loaded again.
                 If andOpen Then

@@ -470,7 +470,7 @@ Partial Public Class FrmMain
 
     Private Sub AddRuleLineClick(sender As Object, e As EventArgs) Handles FourthButton.Click
 
-        If AppData.IsReady Then
+        If AppData.IsReady Or AppData.SecondIndex = -1 Then
             Exit Sub
         End If
 
@@ -510,6 +510,8 @@ Partial Public Class FrmMain
 
         Dim intSelectedLineIndex As Integer
 
+        If AppData.SecondIndex = -1 Then Exit Sub
+
         If AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() = 0 Or AppData.IsReady Then
             Exit Sub
         End If
@@ -539,7 +541,8 @@ Partial Public Class FrmMain
         'remove rule line
         AppData.ClassRules(AppData.SecondIndex).RemoveRuleLine(intSelectedLineIndex)
 
-        If intSelectedLineIndex = AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1 And AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() > 1 Then
+        ' The count is taken after the removal, so this is true when the last line was removed.
+        If intSelectedLineIndex = AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() And AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() > 0 Then
 
             With AppData.ClassRules(AppData.SecondIndex).GetRuleLine(intSelectedLineIndex - 1)
                 .SetAndOrOp(String.Empty)

@@ -32,7 +32,7 @@ Partial Public Class FrmMain
 
                 ' CInt(True) is -1 in VB, so each flag is multiplied by -1 to store 1 for True and
                 ' 0 for False.
-                command.CommandText = String.Format(ResourceStrings.LookupString(1961122955), AppData.ServerUrl,
+                command.CommandText = String.Format(ResourceStrings.LookupString(1961122955), FileStore.EscapeSql(AppData.ServerUrl),
                                                     CInt(Me.WindowState = FormWindowState.Maximized) * -1,
                                                     CInt(AppData.Name <> String.Empty) * -1,
                                                     CInt(AppData.IsPaused) * -1,
@@ -133,10 +133,12 @@ Partial Public Class FrmMain
                 _exportWorker.ReportProgress(90)
             End If
 
-            trs.Dispose()
-            command.Dispose()
         Catch ex As Exception
             MsgBox(ResourceStrings.LookupString(1961119767) & Environment.NewLine & ex.Source, MsgBoxStyle.Critical, ResourceStrings.LookupString(1961120762))
+        Finally
+            ' Disposing a transaction that was not committed rolls it back.
+            If trs IsNot Nothing Then trs.Dispose()
+            command.Dispose()
         End Try
     End Sub
 
@@ -193,18 +195,10 @@ Partial Public Class FrmMain
 
         ' A path that does not exist falls through silently, with no message.
         If File.Exists(Filename) = True Then
-            ' Close any open connection
-            AppData.Database.Close()
-            Application.DoEvents()
-            ' Delete the current (working) database if it exists
-            Try
-                ' A failed delete is ignored. The loop below picks a fresh name anyway.
-                If AppData.TempPath <> String.Empty AndAlso File.Exists(AppData.TempPath) Then
-                    IO.File.Delete(AppData.TempPath)
-                End If
-            Catch
-                ' If it fails, that's irritating
-            End Try
+            ' The current project stays as it is until the new file is decrypted.
+            Dim OldToken As String = AppData.Token
+            Dim OldServerUrl As String = AppData.ServerUrl
+            Dim OldTempPath As String = AppData.TempPath
             ' Decrypt the newly loaded file
             AppData.LogPath = IO.Path.GetTempPath & ResourceStrings.LookupString(1961117324)
             AppData.BackupPath = DateTime.Now.ToString(ResourceStrings.LookupString(1961120681)) & ResourceStrings.LookupString(1961120668)
@@ -227,8 +221,23 @@ Partial Public Class FrmMain
             Try
                 FileStore.DecryptFile(OriginalFile)
             Catch
+                AppData.Token = OldToken
+                AppData.ServerUrl = OldServerUrl
+                AppData.TempPath = OldTempPath
                 MsgBox(ResourceStrings.LookupString(1961120612), MsgBoxStyle.Exclamation, ResourceStrings.LookupString(1961120557))
                 Exit Sub
+            End Try
+            ' Close any open connection
+            AppData.Database.Close()
+            Application.DoEvents()
+            ' Delete the current (working) database if it exists
+            Try
+                ' A failed delete is ignored. The new file has its own fresh name anyway.
+                If OldTempPath <> String.Empty AndAlso File.Exists(OldTempPath) Then
+                    IO.File.Delete(OldTempPath)
+                End If
+            Catch
+                ' If it fails, that's irritating
             End Try
 
             ' Open the decrypted file
@@ -256,6 +265,9 @@ Partial Public Class FrmMain
         Dim tmpAttributeDataType As String = String.Empty
         Dim resultIsRunning As Boolean = False
 
+        Dim command As New SQLiteCommand(AppData.Database)
+        Dim reader As SQLiteDataReader = Nothing
+
         cntr = 0
         Try
             Application.UseWaitCursor = True
@@ -265,9 +277,6 @@ Partial Public Class FrmMain
             ' The form is disabled while loading and re-enabled on both the success and the Catch
             ' path.
             Me.Enabled = False
-
-            Dim command As New SQLiteCommand(AppData.Database)
-            Dim reader As SQLiteDataReader
 
             command.CommandText = ResourceStrings.LookupString(1961120497)
             reader = command.ExecuteReader
@@ -411,6 +420,8 @@ Partial Public Class FrmMain
             Application.UseWaitCursor = False
             StatusTextLabel.Text = ResourceStrings.LookupString(1961118765)
         Catch
+            If reader IsNot Nothing Then reader.Close()
+            command.Dispose()
             Me.Enabled = True
             Application.UseWaitCursor = False
             StatusTextLabel.Text = ResourceStrings.LookupString(1961118765)

@@ -275,9 +275,9 @@ Partial Public Class FrmMain
 
             'Create Excel sheet and fill it with Commands query
             Dim ws As ExcelWorksheet = pck.Workbook.Worksheets.Add(ResourceStrings.LookupString(1961110625))
-            ' There is no header row from the table. Rows 1 and 2 are then used as the header rows
-            ' written below.
-            ws.Cells("A1").LoadFromDataTable(dt, False) 'true: Fill the column header with the Field names
+            ' There is no header row from the table. The data starts at row 3, below the two
+            ' header rows written below.
+            ws.Cells("A3").LoadFromDataTable(dt, False) 'true: Fill the column header with the Field names
 
             ws.Row(1).Style.TextRotation = 90
             ws.Row(1).Style.Font.Bold = True
@@ -353,6 +353,8 @@ Partial Public Class FrmMain
             Me.StatusTextLabel.Text = ResourceStrings.LookupString(1961118765)
             Application.UseWaitCursor = False
             Return
+        Finally
+            pck.Dispose()
         End Try
 
         Me.StatusTextLabel.Text = ResourceStrings.LookupString(1961118765)
@@ -702,16 +704,15 @@ Partial Public Class FrmMain
 
     Private Sub OnMergeMenuOpening(ByVal sender As Object, ByVal e As EventArgs) Handles GetTemplateDropButton.DropDownOpening
 
-        ' With fewer than two rules there is nothing to merge with. The menus are then left as
-        ' they were, not cleared.
-        If AppData.Limit < 2 Then
-            Return
-        End If
-
         ' Both menus are cleared and rebuilt on every opening, so handlers are only attached to
         ' freshly added items.
         Me.GetMenuItemFour.DropDownItems.Clear()
         Me.GetMenuItemFive.DropDownItems.Clear()
+
+        ' With fewer than two rules there is nothing to merge with, so the menus stay empty.
+        If AppData.Limit < 2 Then
+            Return
+        End If
 
         Dim Counter As Integer = 0
         ' The rule currently selected (SecondIndex) is skipped, so Counter tracks the menu

@@ -25,11 +25,14 @@ Public Class FileTests
     <Test>
     Public Sub SaveAsksForTheNameOnceThenWritesTheEncryptedFile()
         Dim target = IO.Path.Combine(_folder, "login.one")
+        ' A copy left behind by an earlier save is overwritten.
+        IO.File.WriteAllText(AppData.TempPath & ".delete", "")
         Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(target)}
             Main.SaveButton.PerformClick()
             Assert.IsTrue(IO.File.Exists(target))
             Dim first = IO.File.ReadAllBytes(target)
             Dim asked = watcher.Captions.Count
+            IO.File.WriteAllText(AppData.TempPath & ".delete", "")
             Main.SaveButton.PerformClick()
             CollectionAssert.DoesNotContain(watcher.Captions.Skip(asked), "Regelbestand opslaan")
             CollectionAssert.AreNotEqual(first, IO.File.ReadAllBytes(target))
@@ -37,6 +40,44 @@ Public Class FileTests
         Assert.IsFalse(IsSqlite(target))
         Assert.AreEqual(target, AppData.Token)
         Assert.IsFalse(AppData.IsOnline)
+    End Sub
+
+    <Test>
+    Public Sub FailedSaveAsKeepsNoPathAndLeavesNoTransaction()
+        Dim gone = IO.Path.Combine(_folder, "gone")
+        Dim target = IO.Path.Combine(_folder, "login.one")
+        IO.Directory.CreateDirectory(gone)
+        Using watcher As New DialogWatcher()
+            ' The folder goes after the dialog has taken the name, so writing the file fails.
+            watcher.OnDialog = Sub(dialog)
+                                   DialogWatcher.TypesFileName(IO.Path.Combine(gone, "login.one"))(dialog)
+                                   If dialog.Controls.OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown) AndAlso IO.Directory.Exists(gone) Then IO.Directory.Delete(gone)
+                               End Sub
+            Main.DeleteButton.PerformClick()
+            CollectionAssert.Contains(watcher.Captions, "Kan bestand niet opslaan!")
+            watcher.OnDialog = DialogWatcher.TypesFileName(target)
+            Main.SaveButton.PerformClick()
+        End Using
+        Assert.IsTrue(IO.File.Exists(target))
+        Assert.IsTrue(Main.Enabled)
+        ' The failed statements of the save left no transaction open.
+        Using begin As New Data.SQLite.SQLiteCommand("BEGIN; ROLLBACK", AppData.Database)
+            begin.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub FileThatIsNoProjectLeavesTheProjectOpen()
+        Dim other = IO.Path.Combine(_folder, "notes.txt")
+        Dim target = IO.Path.Combine(_folder, "login.one")
+        IO.File.WriteAllText(other, "notes")
+        Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(target)}
+            Main.OpenONEFile(other)
+            Assert.AreEqual({ResourceStrings.LookupString(1961120612)}, watcher.Messages)
+            Main.SaveButton.PerformClick()
+        End Using
+        Assert.AreEqual("notes", IO.File.ReadAllText(other))
+        Assert.IsTrue(IO.File.Exists(target))
     End Sub
 
     <Test>

@@ -108,6 +108,34 @@ Public Class RuleTests
     End Sub
 
     <Test>
+    Public Sub DeletingALineKeepsTheLinesBeforeItJoined()
+        AddRuleToProject()
+        FillLine(0, 0, "low")
+        Lines()(5, 0).Value = _and
+        FillLine(1, 1, "on")
+        Lines()(5, 1).Value = _and
+        FillLine(2, 0, "high")
+        Lines().CurrentCell = Lines()(1, 1)
+        Main.FifthButton.PerformClick()
+        Assert.AreEqual(_and, AppData.ClassRules(0).GetRuleLine(0).GetAndOrOp())
+        Lines().CurrentCell = Lines()(1, 1)
+        Main.FifthButton.PerformClick()
+        Assert.AreEqual(String.Empty, AppData.ClassRules(0).GetRuleLine(0).GetAndOrOp())
+        StringAssert.DoesNotEndWith(_and.Trim(), RuleNodes(0).Nodes(0).Text)
+    End Sub
+
+    <Test>
+    Public Sub LineButtonsDoNothingWithoutARule()
+        AddRuleToProject()
+        Main.SecondButton.PerformClick()
+        Dim steps = AppData.Jobs.Count
+        Main.FourthButton.PerformClick()
+        Main.FifthButton.PerformClick()
+        Assert.AreEqual(0, Lines().Rows.Count)
+        Assert.AreEqual(steps, AppData.Jobs.Count)
+    End Sub
+
+    <Test>
     Public Sub ClosingBracketsOfferAsManyAsAreOpen()
         AddRuleToProject()
         FillLine(0, 0, "low")
@@ -139,6 +167,12 @@ Public Class RuleTests
         Assert.AreEqual(3, AppData.ClassRules(0).GetNumberOfRuleLines())
         Assert.AreEqual(3, RuleNodes(0).Nodes.Count)
         Assert.AreEqual(ResourceStrings.LookupString(1961128093), AppData.ClassRules(0).GetRuleLine(1).GetAndOrOp())
+        ' With one rule left, the menus offer no rule.
+        Main.dataGridViewRules.CurrentCell = Main.dataGridViewRules(0, 1)
+        Main.SecondButton.PerformClick()
+        Main.GetTemplateDropButton.ShowDropDown()
+        Main.GetTemplateDropButton.HideDropDown()
+        Assert.AreEqual(0, Main.GetMenuItemFour.DropDownItems.Count + Main.GetMenuItemFive.DropDownItems.Count)
     End Sub
 
     <Test>

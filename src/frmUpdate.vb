@@ -22,12 +22,12 @@ Public Class frmUpdate
             Cursor = Cursors.WaitCursor
             LoadingLabel.Visible = True
             Application.DoEvents()
-            Dim client As WebClient = New WebClient()
+            Using client As WebClient = New WebClient()
 
-            ' Download file.
-            client.DownloadFile("http://www.update-host.example/Update/ONE.zip", FileNameTextBox.Text & "\ONE.zip")
+                ' Download file.
+                client.DownloadFile("http://www.update-host.example/Update/ONE.zip", FileNameTextBox.Text & "\ONE.zip")
 
-            client.Dispose()
+            End Using
 
             LoadingLabel.Visible = False
             Cursor = Cursors.Default
@@ -43,9 +43,15 @@ Public Class frmUpdate
             Cursor = Cursors.Default
             LoadingLabel.Visible = False
 
-            MsgBox("Det finnes ingen nyere installasjon som kan lastes ned ennå.", _
-                    MsgBoxStyle.Critical, _
-                    "Oppdatering")
+            ' Only a missing ONE.zip on the server means there is nothing to download yet. Any other
+            ' failure (no network, the folder, the disk) is shown with its cause.
+            If TryCast(TryCast(ex, WebException)?.Response, HttpWebResponse)?.StatusCode = HttpStatusCode.NotFound Then
+                MsgBox("Det finnes ingen nyere installasjon som kan lastes ned ennå.", _
+                        MsgBoxStyle.Critical, _
+                        "Oppdatering")
+            Else
+                MsgBox(ex.GetBaseException().Message, MsgBoxStyle.Critical, "Oppdatering")
+            End If
         End Try
 
     End Sub

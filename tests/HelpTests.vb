@@ -89,6 +89,19 @@ Public Class HelpTests
     End Sub
 
     <Test>
+    Public Sub DownloadIntoMissingFolderNamesTheCause()
+        Dim target As String = IO.Path.Combine(Folder, "missing")
+        Serve("99.0")
+        Using update As New frmUpdate, watcher As New DialogWatcher()
+            update.Show()
+            update.FileNameTextBox.Text = target
+            update.OkButton.Enabled = True
+            update.OkButton.PerformClick()
+            StringAssert.Contains(target, watcher.Messages.Single())
+        End Using
+    End Sub
+
+    <Test>
     Public Sub InfoLinkOpensTheBrowser()
         ' Mono starts a managed xdg-open by its bare name, so the copy is found in the current folder.
         Dim browser As String = IO.Path.Combine(Folder, "browser")

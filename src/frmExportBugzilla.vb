@@ -125,11 +125,11 @@ Public Class frmExportBugzilla
 
         'Add an entry for the default Tester introduced in v1.0.53
         With l_List_MainHeader
-            ' This entry is added after every class rule, so it maps to the last column the query
-            ' returns.
+            ' This entry, the tester typed in the dialog, is added after every class rule, so it maps
+            ' to the last column the query returns.
             Dim l_TesterHeader As New ExportParameter
             l_TesterHeader.ParameterName = "Format_Tester"
-            l_TesterHeader.ParameterValue = "Added as Default - v1.0.53"
+            l_TesterHeader.ParameterValue = l_Tester
             .Add(l_TesterHeader)
         End With
 
@@ -193,18 +193,18 @@ Public Class frmExportBugzilla
             l_Main += ResourceStrings.LookupString(1961127118)
 
             ' The counter goes up before the row is written, so the last field numbers rows from
-            ' 1.
+            ' 1. A quote inside a quoted field is doubled, as CSV reads it.
             l_Count_Total += 1
 
-            l_Write.WriteLine(l_Quote + l_Product + l_Quote + ResourceStrings.LookupString(1961127090) + _
-                              l_Quote + l_Title + l_Quote + ResourceStrings.LookupString(1961127085) + _
-                              l_Quote + l_Status + l_Quote + ResourceStrings.LookupString(1961127079) + _
-                              l_Quote + l_Priority + l_Quote + ResourceStrings.LookupString(1961127079) + _
-                              l_Quote + l_Category + l_Quote + ResourceStrings.LookupString(1961127085) + _
+            l_Write.WriteLine(l_Quote + l_Product.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127090) + _
+                              l_Quote + l_Title.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127085) + _
+                              l_Quote + l_Status.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127079) + _
+                              l_Quote + l_Priority.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127079) + _
+                              l_Quote + l_Category.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127085) + _
                               l_Quote + ResourceStrings.LookupString(1961127071) + l_Quote + ResourceStrings.LookupString(1961127079) + _
                               l_Quote + ResourceStrings.LookupString(1961127052) + l_Quote + ResourceStrings.LookupString(1961127047) + _
-                              l_Quote + l_Detail + l_Quote + ResourceStrings.LookupString(1961127079) + _
-                              l_Quote + l_Main + l_Quote + ResourceStrings.LookupString(1961127079) + _
+                              l_Quote + l_Detail.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127079) + _
+                              l_Quote + l_Main.Replace(l_Quote, l_Quote + l_Quote) + l_Quote + ResourceStrings.LookupString(1961127079) + _
                               l_Quote + l_Created + l_Quote + ResourceStrings.LookupString(1961127017) + _
                               l_Count_Total.ToString)
         Loop

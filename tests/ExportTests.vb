@@ -1,0 +1,47 @@
+''' <summary>
+''' The Bugzilla and Zeta export dialogs, run over a table made in the new project's working file
+''' (AppData.Name is the query they export).
+''' </summary>
+Public Class ExportTests
+    Inherits MainFormTest
+
+    Private ReadOnly _file As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+
+    <TearDown>
+    Public Sub RemoveFile()
+        IO.File.Delete(_file)
+    End Sub
+
+    ''' <summary>Makes the table and the query; a licensed copy's, as trial mode adds key texts to it.</summary>
+    Private Sub Query(table As String, query As String)
+        AppData.IsDebug = False
+        Using command As New Data.SQLite.SQLiteCommand(table, AppData.Database)
+            command.ExecuteNonQuery()
+        End Using
+        AppData.Name = query
+    End Sub
+
+    ''' <summary>Chooses the file, exports and gives the caption of the last message.</summary>
+    Private Function Export(dialog As Form, fileSelect As Button, ok As Button) As String
+        dialog.Show()
+        Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(_file)}
+            fileSelect.PerformClick()
+            ok.PerformClick()
+            Return watcher.Captions.Last()
+        End Using
+    End Function
+
+    <Test>
+    Public Sub BugzillaRowQuotesTypedValuesAndCarriesTheTester()
+        Query("CREATE TABLE t AS SELECT 7 id, 'Yes' tester", "SELECT id, tester FROM t")
+        Using f As New frmExportBugzilla
+            f.txtProduct.Text = "Big ""A"""
+            f.txtDefaultTester.Text = "Kari"
+            Assert.AreEqual("Export for Bugzilla Import", Export(f, f.btnFileSelect, f.btnOK))
+        End Using
+        Dim row = IO.File.ReadAllLines(_file).Single()
+        StringAssert.StartsWith("""Big """"A""""""" & ResourceStrings.LookupString(1961127090), row)
+        StringAssert.Contains("Format_Tester" & ResourceStrings.LookupString(1961127098) & "Kari" & ResourceStrings.LookupString(1961127122), row)
+    End Sub
+
+End Class

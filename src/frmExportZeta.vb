@@ -43,11 +43,12 @@ Public Class frmExportZeta
         Dim _CharAfterLessonNumber As String
         Dim _QTT As Char = ControlChars.Quote
         Dim _LetterCodeName As String = String.Empty
+        Dim _Reader As SQLiteDataReader = Nothing
 
         Try
             Application.UseWaitCursor = True
-            ' Value is set from the row count every 100 rows, so the count must stay within
-            ' AppData.Width or the Catch branch takes over.
+            ' Value is set from the row count every 100 rows and stays at AppData.Width once the
+            ' count passes it.
             ExportProgressBar.Maximum = AppData.Width
             ExportProgressBar.Visible = True
 
@@ -85,7 +86,7 @@ Public Class frmExportZeta
             End If
 
             '- 결과 값을 읽어온다.
-            Dim _Reader As SQLiteDataReader = _ZetaCMD.ExecuteReader
+            _Reader = _ZetaCMD.ExecuteReader
 
             '- 텍스트 파일에 헤더를 기록한다.
             _StrWriter.WriteLine("#TEXT FORMATTED ONE NOTE FILE")
@@ -94,7 +95,7 @@ Public Class frmExportZeta
             While _Reader.Read
 
                 '- 100 라인마다 프로그레스 바의 값을 갱신한다.
-                If _SplitCnt Mod 100 = 0 Then ExportProgressBar.Value = _SplitCnt
+                If _SplitCnt Mod 100 = 0 Then ExportProgressBar.Value = Math.Min(_SplitCnt, ExportProgressBar.Maximum)
 
                 '- 라인마다 번호를 증가 시킨다. 1씩 증가된다. 
                 _SplitCnt += 1
@@ -159,7 +160,9 @@ Public Class frmExportZeta
         Catch ex As Exception
             Application.UseWaitCursor = False
             ExportProgressBar.Visible = False
-            MsgBox("문제가 발생하였습니다." & Environment.NewLine & "지속될 경우 개발자에게 문의 바랍니다.", MsgBoxStyle.Exclamation, "problem")
+            If _Reader IsNot Nothing Then _Reader.Close()
+            _StrWriter.Close()
+            MsgBox("문제가 발생하였습니다." & Environment.NewLine & ex.Message & Environment.NewLine & "지속될 경우 개발자에게 문의 바랍니다.", MsgBoxStyle.Exclamation, "problem")
             Me.Close()
         End Try
     End Sub

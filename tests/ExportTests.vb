@@ -44,4 +44,14 @@ Public Class ExportTests
         StringAssert.Contains("Format_Tester" & ResourceStrings.LookupString(1961127098) & "Kari" & ResourceStrings.LookupString(1961127122), row)
     End Sub
 
+    <Test>
+    Public Sub ZetaExportsMoreRowsThanWidth()
+        ' A new project's Width is 0, so row 101 sets the progress bar past that.
+        Query("CREATE TABLE z AS WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 101) SELECT i, '-' s FROM n", "SELECT i, s FROM z")
+        Using f As New frmExportZeta
+            Assert.AreEqual("성공", Export(f, f.FileSelectButton, f.OkButton))
+        End Using
+        Assert.AreEqual(101, IO.File.ReadAllLines(_file).Count(Function(line) line = "<Note>"))
+    End Sub
+
 End Class

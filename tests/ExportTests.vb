@@ -12,9 +12,11 @@ Public Class ExportTests
         IO.File.Delete(_file)
     End Sub
 
-    ''' <summary>Makes the table and the query; a licensed copy's, as trial mode adds key texts to it.</summary>
+    ''' <summary>
+    ''' Makes the table and the query. Trial mode adds text to the query, which its closing comment
+    ''' takes in.
+    ''' </summary>
     Private Sub Query(table As String, query As String)
-        AppData.IsDebug = False
         Using command As New Data.SQLite.SQLiteCommand(table, AppData.Database)
             command.ExecuteNonQuery()
         End Using
@@ -33,7 +35,7 @@ Public Class ExportTests
 
     <Test>
     Public Sub BugzillaRowQuotesTypedValuesAndCarriesTheTester()
-        Query("CREATE TABLE t AS SELECT 7 id, 'Yes' tester", "SELECT id, tester FROM t")
+        Query("CREATE TABLE t AS SELECT 7 id, 'Yes' tester", "SELECT id, tester FROM t --")
         Using f As New frmExportBugzilla
             f.txtProduct.Text = "Big ""A"""
             f.txtDefaultTester.Text = "Kari"
@@ -47,7 +49,7 @@ Public Class ExportTests
     <Test>
     Public Sub ZetaExportsMoreRowsThanWidth()
         ' A new project's Width is 0, so row 101 sets the progress bar past that.
-        Query("CREATE TABLE z AS WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 101) SELECT i, '-' s FROM n", "SELECT i, s FROM z")
+        Query("CREATE TABLE z AS WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 101) SELECT i, '-' s FROM n", "SELECT i, s FROM z --")
         Using f As New frmExportZeta
             Assert.AreEqual("성공", Export(f, f.FileSelectButton, f.OkButton))
         End Using

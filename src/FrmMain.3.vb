@@ -320,13 +320,15 @@ Partial Public Class FrmMain
         ' never fits.
         Do While ratio < 1 And i < StrTextAboveDataGrid.Length
             XPathinTextboxwrite = XPathinTextboxwrite.Substring(0,
-                                                                Convert.ToInt32(XPathinTextboxwrite.Length * ratio) -
-                                                                3) & ResourceStrings.LookupString(1961126563)
+                                                                Math.Max(0, Convert.ToInt32(XPathinTextboxwrite.Length * ratio) -
+                                                                3)) & ResourceStrings.LookupString(1961126563)
             size = gr.MeasureString(XPathinTextboxwrite, font)
             stringWidthPixel = Convert.ToInt32(size.Width)
             ratio = Convert.ToDouble(txtWidth) / stringWidthPixel
             i += 1
         Loop
+        gr.Dispose()
+        xpath.Dispose()
         Return XPathinTextboxwrite
     End Function
 

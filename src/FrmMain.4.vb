@@ -551,9 +551,9 @@ Partial Public Class FrmMain
     Private Sub OnNextPageClick(sender As Object, e As EventArgs) Handles GetToolbarButtonTwo.Click
         ' Step is the 1-based first row of the page, DelayMs the page size (at most 1000) and
         ' IntervalMs the total row count. Example with 2500 rows: pages start at 1, 1001 and 2001.
-        ' The last page gets DelayMs = 2500 - 2001 + 1 = 500, and then 2001 + 500 >= 2500 blocks
+        ' The last page gets DelayMs = 2500 - 2001 + 1 = 500, and then 2001 + 500 > 2500 blocks
         ' further paging.
-        If (AppData.[Step] + AppData.DelayMs) >= AppData.IntervalMs Or AppData.IsReady Then Exit Sub
+        If (AppData.[Step] + AppData.DelayMs) > AppData.IntervalMs Or AppData.IsReady Then Exit Sub
         AppData.[Step] += 1000
         If (AppData.[Step] + 1000) > AppData.IntervalMs Then
             AppData.DelayMs = (AppData.IntervalMs - AppData.[Step]) + 1
@@ -585,16 +585,20 @@ Partial Public Class FrmMain
         If RulesTabs().SelectedIndex = e.Index Then
             b = New SolidBrush(Color.FromArgb(0, 122, 204))
             g.FillRectangle(b, e.Bounds)
+            b.Dispose()
 
             b = New SolidBrush(Color.White)
         Else
             b = New SolidBrush(Color.FromArgb(239, 239, 242))
             g.FillRectangle(b, e.Bounds)
+            b.Dispose()
 
             b = New SolidBrush(Color.Black)
         End If
 
         g.DrawString(strTitle, RulesTabs().Font, b, r, sf)
+        b.Dispose()
+        sf.Dispose()
 
     End Sub
 

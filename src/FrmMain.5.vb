@@ -183,9 +183,6 @@ Partial Public Class FrmMain
             Exit Sub
         End If
 
-        addUNDO(AppData.SourceKind.iModifyAttributes) ' Do UNDO
-        AppData.PendingJobs.Clear() : disableREDO() ' Clear REDO Buffer
-
         Dim i As Integer = -1
 
         If AppData.Mode = 0 Then
@@ -228,6 +225,8 @@ Partial Public Class FrmMain
             Exit Sub
         End If
 
+        addUNDO(AppData.SourceKind.iModifyAttributes) ' Do UNDO
+        AppData.PendingJobs.Clear() : disableREDO() ' Clear REDO Buffer
 
         AppData.Mode = AppData.Mode - 1
         ResultIsUpToDate(False)

@@ -39,6 +39,8 @@ Partial Public Class FrmMain
         Dim loCategories As New List(Of String)
         Dim loRanges As New List(Of String)
         Dim loPositions As New List(Of ColumnRange)
+        Dim trans As SQLite.SQLiteTransaction = Nothing
+        Dim reader As SQLite.SQLiteDataReader = Nothing
 
 
         Try
@@ -60,6 +62,7 @@ Partial Public Class FrmMain
 
             If _backgroundWorker.CancellationPending Then
                 e.Cancel = True
+                _command.Dispose()
                 Exit Sub
             End If
 
@@ -125,6 +128,7 @@ Partial Public Class FrmMain
 
             If _backgroundWorker.CancellationPending Then
                 e.Cancel = True
+                _command.Dispose()
                 Exit Sub
             End If
 
@@ -166,19 +170,20 @@ Partial Public Class FrmMain
 
             If _backgroundWorker.CancellationPending Then
                 e.Cancel = True
+                _command.Dispose()
                 Exit Sub
             End If
 
+            _command.Dispose()
             _command = New SQLite.SQLiteCommand(AppData.Database)
 
             Dim commandA As New SQLite.SQLiteCommand(AppData.Database)
 
             _command.CommandText = lsSel
 
-            Dim trans As SQLite.SQLiteTransaction = Nothing
             ' The reader is opened before the transaction starts and closed only after Commit.
             ' Every row insert below runs inside that transaction.
-            Dim reader As SQLite.SQLiteDataReader = _command.ExecuteReader()
+            reader = _command.ExecuteReader()
 
             trans = AppData.Database.BeginTransaction()
 
@@ -322,6 +327,7 @@ Partial Public Class FrmMain
                 e.Result = ResourceStrings.LookupString(1961109835) & AppData.ClassRules(idx).GetDefinitionName()
 
                 reader.Close()
+                trans.Dispose()
                 commandA.Dispose()
                 _command.Dispose()
 
@@ -380,7 +386,9 @@ Partial Public Class FrmMain
 
         Catch ex As Exception
             ' Any failure outside the inner rule Try ends here, with a generic message in
-            ' e.Result.
+            ' e.Result. A reader or transaction still open is closed and rolled back.
+            If reader IsNot Nothing Then reader.Close()
+            If trans IsNot Nothing Then trans.Dispose()
             e.Result = ResourceStrings.LookupString(1961109602)
         End Try
 
@@ -423,6 +431,8 @@ Partial Public Class FrmMain
         command = New SQLite.SQLiteCommand(lsSql, AppData.Database)
         adapter.SelectCommand = command
         adapter.Fill(myDataTable)
+        adapter.Dispose()
+        command.Dispose()
 
         ScrollGrid().DataSource = myDataTable
 

@@ -263,6 +263,11 @@ End Class
 
         Me.myRuleLines.RemoveAt(LineID)
 
+        ' The lines after the removed one move up, so their IDs stay 1 to the count.
+        For index As Integer = LineID To Me.myNumberOfRuleLines - 1
+            Me.myRuleLines.Item(index).SetLineId(index + 1)
+        Next
+
     End Sub
 
     Sub ClearRuleLines()

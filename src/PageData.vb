@@ -4,6 +4,17 @@
 ''' member; each group below reads or writes one field.
 ''' </summary>
 Partial Public NotInheritable Class PageData
+    Implements ICloneable
+
+    Private Name As String
+    Private Username As String
+    Private Level As Integer = 0
+    Private Permissions As New List(Of NameValue)
+    Private T1 As Integer = 0
+    Public IsSelected As Boolean = False
+    Public Sub New()
+
+    End Sub
 
     ''' <summary>
     ''' The values are cloned too, so an undo snapshot keeps its own copies.

@@ -1,23 +1,6 @@
 Imports System
 Imports System.Collections.Generic
 
-'start classes section ..............................................................................
-
-Partial Public NotInheritable Class PageData
-    Implements ICloneable
-
-    Private Name As String
-    Private Username As String
-    Private Level As Integer = 0
-    Private Permissions As New List(Of NameValue)
-    Private T1 As Integer = 0
-    Public IsSelected As Boolean = False
-    Public Sub New()
-
-    End Sub
-
-End Class
-
 Public NotInheritable Class SourceSet
 
     Public Source As SourceKind
@@ -91,4 +74,3 @@ End Class
 ''' </summary>
 Public NotInheritable Class ExportOptions
 End Class
-'end classes section.................................................................................

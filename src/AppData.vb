@@ -76,42 +76,6 @@ Partial Public Module AppData
 
         End Sub
 
-        Public ReadOnly Property Name As String
-            Get
-                Return Key
-            End Get
-        End Property
-
-        Public ReadOnly Property csValue As String
-            Get
-                Return Key
-            End Get
-        End Property
-
-        Public ReadOnly Property Description As String
-            Get
-                Return Key
-            End Get
-        End Property
-
-        Public ReadOnly Property LetterString As String
-            Get
-                Return Key
-            End Get
-        End Property
-
-        Public ReadOnly Property myPropertyVal As String
-            Get
-                Return Key
-            End Get
-        End Property
-
-        Public ReadOnly Property csDescription As String
-            Get
-                Return Value
-            End Get
-        End Property
-
         ''' <summary>
         ''' Both fields are strings, so a memberwise copy is a full copy.
         ''' </summary>

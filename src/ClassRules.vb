@@ -131,15 +131,7 @@ End Class
         Return myRuleLines.Item(index)
     End Function
 
-    Function GetRuleLineAt(ByVal index As Integer) As ClassRuleLines
-        Return GetRuleLine(index)
-    End Function
-
     Function GetAction() As Integer
-        Return myAction
-    End Function
-
-    Function GetGlobalFlag() As Integer
         Return myAction
     End Function
 
@@ -147,35 +139,11 @@ End Class
         Return myInformation
     End Function
 
-    Function GetScoreName() As String
-        Return myInformation
-    End Function
-
-    Function Format_Summary() As String
-        Return myInformation
-    End Function
-
     Function GetRuleName() As String
         Return myRuleName
     End Function
 
-    Function GetDefinitionName() As String
-        Return myRuleName
-    End Function
-
-    Function GetNTCD() As String
-        Return myRuleName
-    End Function
-
-    Function Ist_Number() As String
-        Return myRuleName
-    End Function
-
     Function GetNumberOfRuleLines() As Integer
-        Return myNumberOfRuleLines
-    End Function
-
-    Function LineCount() As Integer
         Return myNumberOfRuleLines
     End Function
 

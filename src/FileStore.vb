@@ -122,27 +122,15 @@ Public Module FileStore
     ''' <summary>
     ''' Index of the attribute with that name, -1 if none.
     ''' </summary>
-    Public Function getAspectIndex(ByVal name As String) As Integer
-        Return AppData.Pages.FindIndex(Function(page) page.GetName() = name)
-    End Function
-
     Public Function GetAttributeIndex(ByVal name As String) As Integer
-        Return getAspectIndex(name)
-    End Function
-
-    Public Function ColumnIndexOfName(ByVal name As String) As Integer
-        Return getAspectIndex(name)
+        Return AppData.Pages.FindIndex(Function(page) page.GetName() = name)
     End Function
 
     ''' <summary>
     ''' Index of the rule with that name, -1 if none.
     ''' </summary>
-    Public Function getRuleIndex(ByVal name As String) As Integer
+    Public Function GetRuleIndex(ByVal name As String) As Integer
         Return AppData.ClassRules.FindIndex(Function(rule) rule.GetRuleName() = name)
-    End Function
-
-    Public Function detectRuleIndexOfName(ByVal name As String) As Integer
-        Return getRuleIndex(name)
     End Function
 
     ''' <summary>
@@ -204,9 +192,9 @@ Public Module FileStore
         Dim column As Integer = 0
         For pageIndex As Integer = 0 To AppData.Mode - 1
             If AppData.Pages(pageIndex).GetName() = attributeName Then
-                Return column + AppData.Pages(pageIndex).getAspectLineIndex(valueName)
+                Return column + AppData.Pages(pageIndex).GetValueIndex(valueName)
             End If
-            column += AppData.Pages(pageIndex).GetCellCount()
+            column += AppData.Pages(pageIndex).GetValueCount()
         Next
         Return -1
     End Function

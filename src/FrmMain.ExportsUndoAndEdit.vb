@@ -47,10 +47,10 @@ Partial Public Class FrmMain
         ' has to match the query's column order, because the loops over reader1 below find columns
         ' by position.
         For x As Integer = 0 To AppData.Pages.Count - 1
-            For s As Integer = 0 To AppData.Pages(x).GetLineCount() - 1
+            For s As Integer = 0 To AppData.Pages(x).GetValueCount() - 1
                 Dim cellColumn = New AttributeColumn With {
                     .Name = AppData.Pages(x).GetName(),
-                    .Value = AppData.Pages(x).GetLine(s).Key
+                    .Value = AppData.Pages(x).GetValue(s).Key
                 }
                 CellColumns.Add(cellColumn)
             Next
@@ -89,17 +89,17 @@ Partial Public Class FrmMain
             For Each p As PageData In AppData.Pages
                 writer.WriteStartElement("Property")
                 writer.WriteElementString("Name", p.GetName())
-                writer.WriteElementString("Comments", p.GetComment())
-                writer.WriteElementString("Type", p.GetKind().ToString())
-                writer.WriteElementString("Lines_Count", p.GetLineCount().ToString())
+                writer.WriteElementString("Comments", p.GetFilterString())
+                writer.WriteElementString("Type", p.GetFilterType().ToString())
+                writer.WriteElementString("Lines_Count", p.GetValueCount().ToString())
                 writer.WriteStartElement("Lines")
 
-                For z As Integer = 0 To p.GetLineCount() - 1
+                For z As Integer = 0 To p.GetValueCount() - 1
 
                     writer.WriteStartElement("Line")
 
-                    writer.WriteElementString("Name", p.GetLine(z).Key)
-                    writer.WriteElementString("Comments", p.GetLine(z).Value)
+                    writer.WriteElementString("Name", p.GetValue(z).Key)
+                    writer.WriteElementString("Comments", p.GetValue(z).Value)
 
                     writer.WriteEndElement()   'End Line
                 Next
@@ -293,14 +293,14 @@ Partial Public Class FrmMain
             file_size = 2
             'Add Properties and Values
             For i = 0 To AppData.Mode - 1
-                For j = 0 To AppData.Pages(i).GetLineCount() - 1
+                For j = 0 To AppData.Pages(i).GetValueCount() - 1
                     ws.Cells(1, file_size).Value = AppData.Pages(i).GetName()
-                    If AppData.Pages(i).GetComment() <> String.Empty Then
-                        ws.Cells(1, file_size).AddComment(AppData.Pages(i).GetComment(), ResourceStrings.LookupString(1961110625))
+                    If AppData.Pages(i).GetFilterString() <> String.Empty Then
+                        ws.Cells(1, file_size).AddComment(AppData.Pages(i).GetFilterString(), ResourceStrings.LookupString(1961110625))
                     End If
-                    ws.Cells(2, file_size).Value = AppData.Pages(i).GetLine(j).Key
-                    If AppData.Pages(i).GetLine(j).Value <> String.Empty Then
-                        ws.Cells(2, file_size).AddComment(AppData.Pages(i).GetLine(j).Value, ResourceStrings.LookupString(1961110625))
+                    ws.Cells(2, file_size).Value = AppData.Pages(i).GetValue(j).Key
+                    If AppData.Pages(i).GetValue(j).Value <> String.Empty Then
+                        ws.Cells(2, file_size).AddComment(AppData.Pages(i).GetValue(j).Value, ResourceStrings.LookupString(1961110625))
                     End If
 
                     ws.Column(file_size).Width = 4
@@ -517,7 +517,7 @@ Partial Public Class FrmMain
                         ShowValues()
                         ' A rule-grid row is selected only if the property has lines and a row
                         ' index was stored.
-                        If AppData.Pages(.SourceIndex).GetLineCount() > 0 And .ClassIndex > -1 Then
+                        If AppData.Pages(.SourceIndex).GetValueCount() > 0 And .ClassIndex > -1 Then
                             Me.GetRuleGrid.CurrentCell = Me.GetRuleGrid.Item(0, .ClassIndex)
                             Me.GetRuleGrid.Rows(.ClassIndex).Selected = True
                         End If
@@ -538,7 +538,7 @@ Partial Public Class FrmMain
                     ' page ends up with no lines.
                     s_array = New AppData.NameValue(.Entries.Count - 1) {}
                     .Entries.CopyTo(s_array)
-                    AppData.Pages(.SourceIndex).SetLines(s_array)
+                    AppData.Pages(.SourceIndex).SetValues(s_array)
 
                     RefreshTreeview()
 

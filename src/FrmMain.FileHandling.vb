@@ -58,18 +58,18 @@ Partial Public Class FrmMain
                 ' Save each attribute (ID is Insert-order)
                 command.CommandText = String.Format(ResourceStrings.LookupString(1961123718), a,
                                                     FileStore.EscapeSql(AppData.Pages(a).GetName()),
-                                                    AppData.Pages(a).GetDataType(),
-                                                    FileStore.EscapeSql(AppData.Pages(a).GetDefaultText()))
+                                                    AppData.Pages(a).GetFilterType(),
+                                                    FileStore.EscapeSql(AppData.Pages(a).GetFilterString()))
                 command.ExecuteNonQuery()
                 ' Save dropdown values for each attribute
                 command.CommandText = String.Format(ResourceStrings.LookupString(1961123142), ResourceStrings.LookupString(1961123609) & a.ToString)
                 command.ExecuteNonQuery()
                 command.CommandText = String.Format(ResourceStrings.LookupString(1961123592), ResourceStrings.LookupString(1961123609) & a.ToString)
                 command.ExecuteNonQuery()
-                For c = 0 To AppData.Pages(a).GetDropdownCount() - 1
+                For c = 0 To AppData.Pages(a).GetValueCount() - 1
                     command.CommandText = String.Format(ResourceStrings.LookupString(1961123488), a, c,
-                                                        FileStore.EscapeSql(AppData.Pages(a).GetDropdown(c).Key),
-                                                        FileStore.EscapeSql(AppData.Pages(a).GetDropdown(c).Value))
+                                                        FileStore.EscapeSql(AppData.Pages(a).GetValue(c).Key),
+                                                        FileStore.EscapeSql(AppData.Pages(a).GetValue(c).Value))
                     command.ExecuteNonQuery()
                 Next
             Next
@@ -289,10 +289,10 @@ Partial Public Class FrmMain
 
                 tmpAttributes.SetName(reader(0).ToString)
                 ' Datatype
-                tmpAttributes.SetDataType(CInt(reader(1).ToString))
+                tmpAttributes.SetFilterType(CInt(reader(1).ToString))
 
                 ' Default text
-                tmpAttributes.SetDefaultText(reader(2).ToString)
+                tmpAttributes.SetFilterString(reader(2).ToString)
                 ' Mode stays equal to Pages.Count. Later loops index Pages from 0 to Mode - 1.
                 AppData.Mode = AppData.Mode + 1
                 AppData.Pages.Add(tmpAttributes)
@@ -313,7 +313,7 @@ Partial Public Class FrmMain
                         Dim tmpDropdown As New AppData.NameValue
                         tmpDropdown.Key = tmpAttributeName
                         tmpDropdown.Value = tmpAttributeDataType
-                        .AddDropdown(tmpDropdown)
+                        .AddValue(tmpDropdown)
                     End With
                 End While
                 reader.Close()
@@ -509,7 +509,7 @@ Partial Public Class FrmMain
         End If
         ' All attributes must have at least one value
         For a = 0 To AppData.Mode - 1
-            If AppData.Pages(a).GetDropdownCount() = 0 Then
+            If AppData.Pages(a).GetValueCount() = 0 Then
                 MsgBox(ResourceStrings.LookupString(1961121124) & AppData.Pages(a).GetName() & ResourceStrings.LookupString(1961121064), MsgBoxStyle.Information, ResourceStrings.LookupString(1961121159))
                 Return False
             End If

@@ -139,7 +139,7 @@ Partial Public Class FrmMain
             Return String.Empty
         End If
 
-        Return AppData.Pages(CInt(values(0).Remove(0, 1))).SelectString()
+        Return AppData.Pages(CInt(values(0).Remove(0, 1))).GetName()
 
     End Function
 
@@ -153,7 +153,7 @@ Partial Public Class FrmMain
             Return String.Empty
         End If
 
-        Return AppData.Pages(CInt(values(0).Remove(0, 1))).aspectLine(CInt(values(1).Remove(0, 1))).Name
+        Return AppData.Pages(CInt(values(0).Remove(0, 1))).GetValue(CInt(values(1).Remove(0, 1))).Key
 
     End Function
 
@@ -401,9 +401,9 @@ Partial Public Class FrmMain
                     ' page 0 holds only 3, so remaining becomes 2 and line index 1 of page 1 is
                     ' used. The position must not exceed the total line count of all pages.
                     Do
-                        If remaining <= AppData.Pages(pageIndex).aspectLineCount() Then
-                            attributeName = AppData.Pages(pageIndex).SelectString()
-                            valueName = AppData.Pages(pageIndex).aspectLine(remaining - 1).Name
+                        If remaining <= AppData.Pages(pageIndex).GetValueCount() Then
+                            attributeName = AppData.Pages(pageIndex).GetName()
+                            valueName = AppData.Pages(pageIndex).GetValue(remaining - 1).Key
 
                             ruleLine.SetOpenBracket(String.Empty)
                             ruleLine.SetAttributeName(attributeName)
@@ -420,7 +420,7 @@ Partial Public Class FrmMain
                             AppData.ClassRules(AppData.Limit - 1).AddRuleLine(ruleLine)
                             found = True
                         Else
-                            remaining -= AppData.Pages(pageIndex).aspectLineCount()
+                            remaining -= AppData.Pages(pageIndex).GetValueCount()
                             pageIndex += 1
                         End If
                     Loop While Not found
@@ -770,7 +770,7 @@ Partial Public Class FrmMain
             Case 2
                 If GetNodeTree().SelectedNode.Parent.Text = "Aspectklassen" Then
 
-                    AppData.CurrentIndex = FileStore.getAspectIndex(GetNodeTree().SelectedNode.Text)
+                    AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Text)
 
                     ' The flag keeps the grid selection handlers from reacting while the row is
                     ' set from code. It must be cleared again after the selection.
@@ -809,7 +809,7 @@ Partial Public Class FrmMain
 
                     AppData.Label = GetNodeTree().SelectedNode.Parent.Text
 
-                    AppData.CurrentIndex = FileStore.getAspectIndex(AppData.Label)
+                    AppData.CurrentIndex = FileStore.GetAttributeIndex(AppData.Label)
 
                     _suppressSelectionEvents = True
 
@@ -877,14 +877,14 @@ Partial Public Class FrmMain
             Try
 
                 If GetNodeTree().SelectedNode.Level = 0 Then
-                    AppData.CurrentIndex = FileStore.getAspectIndex(GetNodeTree().SelectedNode.Text)
+                    AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Text)
                     AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
                     ' -1 means the selected node is a page itself, not one of its lines.
                     AppData.FirstIndex = -1
                 Else
-                    AppData.CurrentIndex = FileStore.getAspectIndex(GetNodeTree().SelectedNode.Parent.Text)
+                    AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Parent.Text)
                     AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
-                    AppData.FirstIndex = AppData.CurrentPage.getAspectLineIndex(GetNodeTree().SelectedNode.Text)
+                    AppData.FirstIndex = AppData.CurrentPage.GetValueIndex(GetNodeTree().SelectedNode.Text)
 
                 End If
             Catch ex As Exception
@@ -901,13 +901,13 @@ Partial Public Class FrmMain
         Try
 
             If GetNodeTree().SelectedNode.Level = 0 Then
-                AppData.CurrentIndex = FileStore.getAspectIndex(GetNodeTree().SelectedNode.Text)
+                AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Text)
                 AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
                 AppData.FirstIndex = -1
             Else
-                AppData.CurrentIndex = FileStore.getAspectIndex(GetNodeTree().SelectedNode.Parent.Text)
+                AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Parent.Text)
                 AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
-                AppData.FirstIndex = AppData.CurrentPage.getAspectLineIndex(GetNodeTree().SelectedNode.Text)
+                AppData.FirstIndex = AppData.CurrentPage.GetValueIndex(GetNodeTree().SelectedNode.Text)
 
             End If
         Catch ex As Exception

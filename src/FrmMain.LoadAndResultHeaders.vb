@@ -280,7 +280,7 @@ Partial Public Class FrmMain
                         .Tag = ScrollGrid.Columns(e.ColumnIndex).Tag
                         ' The width is we() times this cell's width. For example, 3 × 60 px = 180
                         ' px.
-                        .Width = AppData.Pages(GetTagIndex(.Tag.ToString)).we() * e.CellBounds.Width
+                        .Width = AppData.Pages(GetTagIndex(.Tag.ToString)).GetValueCount() * e.CellBounds.Width
                         .BackColor = ScrollGrid.Columns(e.ColumnIndex).HeaderCell.Style.BackColor
                         .ForeColor = Color.Black
                         .Name = e.ColumnIndex.ToString
@@ -290,8 +290,8 @@ Partial Public Class FrmMain
                         .Text = TruncateText(strTooltip, .Font, .Width)
                         .ReadOnly = True
                         .Cursor = Cursors.Default
-                        If AppData.Pages(GetTagIndex(.Tag.ToString)).ay() <> String.Empty Then
-                            strTooltip = String.Concat(strTooltip, Environment.NewLine, ResourceStrings.LookupString(1961127420), AppData.Pages(GetTagIndex(.Tag.ToString)).ay(), ResourceStrings.LookupString(1961127412))
+                        If AppData.Pages(GetTagIndex(.Tag.ToString)).GetFilterString() <> String.Empty Then
+                            strTooltip = String.Concat(strTooltip, Environment.NewLine, ResourceStrings.LookupString(1961127420), AppData.Pages(GetTagIndex(.Tag.ToString)).GetFilterString(), ResourceStrings.LookupString(1961127412))
                         End If
                         objtooltip.SetToolTip(TextBox, strTooltip)
                         .Show()

@@ -37,22 +37,22 @@ Partial Public Class FrmMain
 
         ' The operator goes on the target rule's current last line, before anything is appended,
         ' so it joins the old lines to the appended group.
-        AppData.ClassRules(AppData.SecondIndex).GetRuleLineAt(AppData.ClassRules(AppData.SecondIndex).LineCount() - 1).SetAndOrOp(ResourceStrings.LookupString(1961128093))
+        AppData.ClassRules(AppData.SecondIndex).GetRuleLine(AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1).SetAndOrOp(ResourceStrings.LookupString(1961128093))
 
         ' The appended lines are wrapped in one pair of brackets: an extra open bracket on the
         ' first and an extra closed bracket on the last. A one-line source rule gets both on the
         ' same line.
-        For t = 0 To AppData.ClassRules(rlIndex).LineCount() - 1
-            AppData.ClassRules(AppData.SecondIndex).AddRuleLine(AppData.ClassRules(rlIndex).GetRuleLineAt(t))
+        For t = 0 To AppData.ClassRules(rlIndex).GetNumberOfRuleLines() - 1
+            AppData.ClassRules(AppData.SecondIndex).AddRuleLine(AppData.ClassRules(rlIndex).GetRuleLine(t))
 
             If t = 0 Then
-                With AppData.ClassRules(AppData.SecondIndex).GetRuleLineAt(AppData.ClassRules(AppData.SecondIndex).LineCount() - 1)
+                With AppData.ClassRules(AppData.SecondIndex).GetRuleLine(AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1)
                     .SetOpenBracket(.GetOpenBracket() & ResourceStrings.LookupString(1961131542))
                 End With
             End If
 
-            If t = AppData.ClassRules(rlIndex).LineCount() - 1 Then
-                With AppData.ClassRules(AppData.SecondIndex).GetRuleLineAt(AppData.ClassRules(AppData.SecondIndex).LineCount() - 1)
+            If t = AppData.ClassRules(rlIndex).GetNumberOfRuleLines() - 1 Then
+                With AppData.ClassRules(AppData.SecondIndex).GetRuleLine(AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1)
                     .SetClosedBracket(.GetClosedBracket() & ResourceStrings.LookupString(1961128202))
                 End With
             End If
@@ -89,13 +89,13 @@ Partial Public Class FrmMain
 
         txt = String.Empty
         ' An empty page leaves the clipboard unchanged.
-        If AppData.Pages(AppData.CurrentIndex).LineCount() = 0 Then Exit Sub
+        If AppData.Pages(AppData.CurrentIndex).GetValueCount() = 0 Then Exit Sub
 
-        For t = 0 To AppData.Pages(AppData.CurrentIndex).LineCount() - 1
-            txt = txt & AppData.Pages(AppData.CurrentIndex).GetRuleLineAt(t).Key
+        For t = 0 To AppData.Pages(AppData.CurrentIndex).GetValueCount() - 1
+            txt = txt & AppData.Pages(AppData.CurrentIndex).GetValue(t).Key
             ' A newline goes between lines but not after the last one, so keys A and B give "A" +
             ' NewLine + "B".
-            If t <> AppData.Pages(AppData.CurrentIndex).LineCount() - 1 Then
+            If t <> AppData.Pages(AppData.CurrentIndex).GetValueCount() - 1 Then
                 txt = txt & System.Environment.NewLine
             End If
         Next
@@ -149,7 +149,7 @@ Partial Public Class FrmMain
                     Dim rl As New AppData.NameValue
                     rl.Key = clp(l)
                     rl.Value = String.Empty
-                    .AddRuleLine(rl)
+                    .AddValue(rl)
                 End With
                 c = c + 1
             End If
@@ -171,8 +171,8 @@ Partial Public Class FrmMain
 
             ShowValues()
 
-            GetRuleGrid().CurrentCell = GetRuleGrid().Item(0, AppData.Pages(AppData.CurrentIndex).LineCount() - 1)
-            GetRuleGrid().Rows(AppData.Pages(AppData.CurrentIndex).LineCount() - 1).Selected = True
+            GetRuleGrid().CurrentCell = GetRuleGrid().Item(0, AppData.Pages(AppData.CurrentIndex).GetValueCount() - 1)
+            GetRuleGrid().Rows(AppData.Pages(AppData.CurrentIndex).GetValueCount() - 1).Selected = True
 
         End If
 
@@ -352,7 +352,7 @@ Partial Public Class FrmMain
 
                         If IsValueNameFree(selTxt, t) = True Then
                             menuLen = menuLen + 1
-                            mnuContext.MenuItems.Add(ResourceStrings.LookupString(1961107922) + AppData.Pages(t).GetHeading() + ResourceStrings.LookupString(1961107887))
+                            mnuContext.MenuItems.Add(ResourceStrings.LookupString(1961107922) + AppData.Pages(t).GetName() + ResourceStrings.LookupString(1961107887))
                             mnuContext.MenuItems(menuLen).Tag = t
 
                             AddHandler mnuContext.MenuItems(menuLen).Click, AddressOf ApplyRuleFromMenu
@@ -384,7 +384,7 @@ Partial Public Class FrmMain
         GetRecentDropButtonMain().DropDownItems.Clear()
 
         For t = 0 To AppData.Mode - 1
-            GetRecentDropButtonMain().DropDownItems.Add(AppData.Pages(t).GetHeading())
+            GetRecentDropButtonMain().DropDownItems.Add(AppData.Pages(t).GetName())
             ' Every page gets an item here and names that are taken are disabled, not left out, so
             ' the item index equals the page index.
             GetRecentDropButtonMain().DropDownItems(t).Tag = t
@@ -425,9 +425,9 @@ Partial Public Class FrmMain
 
             newText = sText
 
-            rl.SetHeading(newText)
-            rl.SetCoding(0)
-            rl.SetAddOrder(String.Empty)
+            rl.SetName(newText)
+            rl.SetFilterType(0)
+            rl.SetFilterString(String.Empty)
             ' Mode is kept equal to the number of pages, so Mode - 1 is the index of the page just
             ' added. The tree node and grid row added next use that same index.
             AppData.Mode = AppData.Mode + 1
@@ -440,11 +440,11 @@ Partial Public Class FrmMain
             Dim dt As DataGridView = DataGridViewAttributes
 
             dt.Rows.Add()
-            dt(0, AppData.CurrentIndex).Value = AppData.Pages(AppData.CurrentIndex).GetHeading()
+            dt(0, AppData.CurrentIndex).Value = AppData.Pages(AppData.CurrentIndex).GetName()
 
             ' A new rule always has coding 0 here. Codings other than 0 to 2 would leave the cell
             ' empty.
-            Select Case AppData.Pages(AppData.CurrentIndex).GetCoding()
+            Select Case AppData.Pages(AppData.CurrentIndex).GetFilterType()
                 Case 0
                     dt(1, AppData.CurrentIndex).Value = ResourceStrings.LookupString(1961116721)
                 Case 1
@@ -453,7 +453,7 @@ Partial Public Class FrmMain
                     dt(1, AppData.CurrentIndex).Value = ResourceStrings.LookupString(1961116693)
             End Select
 
-            dt(2, AppData.CurrentIndex).Value = AppData.Pages(AppData.CurrentIndex).GetAddOrder()
+            dt(2, AppData.CurrentIndex).Value = AppData.Pages(AppData.CurrentIndex).GetFilterString()
 
             dt = Nothing
             GetNodeTree().ExpandAll()
@@ -497,7 +497,7 @@ Partial Public Class FrmMain
                 rl.Key = sText
                 rl.Value = String.Empty
 
-                .AddRuleLine(rl)
+                .AddValue(rl)
             End With
 
             RefreshTreeview()

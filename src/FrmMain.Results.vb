@@ -75,7 +75,7 @@ Partial Public Class FrmMain
             For idx = 0 To AppData.Mode - 1
 
                 If AppData.Pages(idx).GetFilterType() = 0 Then
-                    AppData.Width = AppData.Width * AppData.Pages(idx).GetCellCount()
+                    AppData.Width = AppData.Width * AppData.Pages(idx).GetValueCount()
                 End If
 
                 If idx = 0 Then
@@ -86,29 +86,29 @@ Partial Public Class FrmMain
 
                         ' Pages with a non-zero filter type get a ColumnRange over their flat cell
                         ' indices. IsActive marks type 2.
-                        loPositions.Add(New ColumnRange With {.IsActive = AppData.Pages(idx).GetFilterType() = 2, .StartIndex = 0, .EndIndex = AppData.Pages(idx).GetCellCount() - 1})
+                        loPositions.Add(New ColumnRange With {.IsActive = AppData.Pages(idx).GetFilterType() = 2, .StartIndex = 0, .EndIndex = AppData.Pages(idx).GetValueCount() - 1})
                     End If
                 Else
 
                     ' This is the start of this page's cells in the flat cell numbering: the
                     ' previous page's count plus all earlier counts. With counts 3, 4 and 2, page
                     ' 1 starts at 3 and page 2 at 7.
-                    idxColRs = AppData.Pages(idx - 1).GetCellCount() + cntRow
+                    idxColRs = AppData.Pages(idx - 1).GetValueCount() + cntRow
                     lsFromInsert = String.Format(ResourceStrings.LookupString(1961121706), lsFromInsert, idx, idxColRs)
 
                     If AppData.Pages(idx).GetFilterType() <> 0 Then
                         lsWhere = String.Format(ResourceStrings.LookupString(1961121670), lsWhere, idx, idxColRs)
 
-                        loPositions.Add(New ColumnRange With {.IsActive = AppData.Pages(idx).GetFilterType() = 2, .StartIndex = idxColRs, .EndIndex = idxColRs + AppData.Pages(idx).GetCellCount() - 1})
+                        loPositions.Add(New ColumnRange With {.IsActive = AppData.Pages(idx).GetFilterType() = 2, .StartIndex = idxColRs, .EndIndex = idxColRs + AppData.Pages(idx).GetValueCount() - 1})
                     End If
 
-                    cntRow = cntRow + AppData.Pages(idx - 1).GetCellCount()
+                    cntRow = cntRow + AppData.Pages(idx - 1).GetValueCount()
 
                 End If
 
                 lsFields = String.Format(ResourceStrings.LookupString(1961121618), lsFields, idx)
 
-                For j = 0 To AppData.Pages(idx).GetCellCount() - 1
+                For j = 0 To AppData.Pages(idx).GetValueCount() - 1
                     lsValues = String.Format(ResourceStrings.LookupString(1961121597), lsValues, c)
                     c = c + 1
                 Next
@@ -139,13 +139,13 @@ Partial Public Class FrmMain
 
                     lsValues = String.Format(ResourceStrings.LookupString(1961121533), lsValues, idx)
 
-                    loCategoryList.Add(AppData.ClassRules(idx).GetDefinitionName())
+                    loCategoryList.Add(AppData.ClassRules(idx).GetRuleName())
 
                     loCategories.Add(FileStore.GetCategoryName(idx))
 
                     ' A global flag of 0 is stored as 1 and handled as Local below. Any other flag
                     ' becomes 0, handled as Global.
-                    If AppData.ClassRules(idx).GetGlobalFlag() = 0 Then
+                    If AppData.ClassRules(idx).GetAction() = 0 Then
                         _class.Add(1)
                     Else
                         _class.Add(0)
@@ -324,7 +324,7 @@ Partial Public Class FrmMain
 
                 ' idx still holds the index of the class rule whose statement failed, so the
                 ' message names it.
-                e.Result = ResourceStrings.LookupString(1961109835) & AppData.ClassRules(idx).GetDefinitionName()
+                e.Result = ResourceStrings.LookupString(1961109835) & AppData.ClassRules(idx).GetRuleName()
 
                 reader.Close()
                 trans.Dispose()
@@ -356,7 +356,7 @@ Partial Public Class FrmMain
             ' used twice in the statement.
             For idx = 0 To AppData.Pages.Count - 1
 
-                For j = 0 To AppData.Pages(idx).GetCellCount() - 1
+                For j = 0 To AppData.Pages(idx).GetValueCount() - 1
 
                     lsGroupResults = lsGroupResults & ResourceStrings.LookupString(1961121312) & c.ToString() & ResourceStrings.LookupString(1961127079)
 
@@ -457,15 +457,15 @@ Partial Public Class FrmMain
                 ' Column 0 is left out. Columns from 1 onward follow the flat cell order, then one
                 ' column per class rule, then one last column. The grid must have 1 + all cells +
                 ' Limit + 1 columns or Columns.Item throws.
-                For idxC = 0 To AppData.Pages(idx).GetCellCount() - 1
+                For idxC = 0 To AppData.Pages(idx).GetValueCount() - 1
 
                     iValueInRule = iValueInRule + 1
 
                     ScrollGrid().Columns.Item(iValueInRule).Width = 24
-                    ScrollGrid().Columns.Item(iValueInRule).HeaderText = AppData.Pages(idx).GetAttribute(idxC).csValue
+                    ScrollGrid().Columns.Item(iValueInRule).HeaderText = AppData.Pages(idx).GetValue(idxC).Key
                     ' The last number in the Tag is the zero-based flat cell index.
                     ScrollGrid().Columns.Item(iValueInRule).Tag = ResourceStrings.LookupString(1961117626) & idx.ToString() & ResourceStrings.LookupString(1961109513) & idxC.ToString() & ResourceStrings.LookupString(1961109504) & (iValueInRule - 1).ToString()
-                    ScrollGrid().Columns.Item(iValueInRule).ToolTipText = AppData.Pages(idx).GetAttribute(idxC).csDescription
+                    ScrollGrid().Columns.Item(iValueInRule).ToolTipText = AppData.Pages(idx).GetValue(idxC).Value
                     ScrollGrid().Columns.Item(iValueInRule).DefaultCellStyle.BackColor = _rowBackColor
                     ScrollGrid().Columns.Item(iValueInRule).HeaderCell.Style.BackColor = _rowBackColor
                     ScrollGrid().Columns.Item(iValueInRule).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -485,7 +485,7 @@ Partial Public Class FrmMain
                     iValueInRule = iValueInRule + 1
                     ScrollGrid().Columns.Item(iValueInRule).Width = 24
 
-                    ScrollGrid().Columns.Item(iValueInRule).HeaderText = AppData.ClassRules(idx).GetDefinitionName()
+                    ScrollGrid().Columns.Item(iValueInRule).HeaderText = AppData.ClassRules(idx).GetRuleName()
                     ScrollGrid().Columns.Item(iValueInRule).Tag = ResourceStrings.LookupString(1961109693) & idx.ToString()
                     ScrollGrid().Columns.Item(iValueInRule).ToolTipText = String.Empty
                     ScrollGrid().Columns.Item(iValueInRule).DefaultCellStyle.BackColor = Color.Yellow
@@ -694,7 +694,7 @@ Partial Public Class FrmMain
                 AppData.FirstIndex = -1
 
             Else
-                If AppData.Pages(AppData.CurrentIndex).GetCellCount() = 0 Then
+                If AppData.Pages(AppData.CurrentIndex).GetValueCount() = 0 Then
                     AppData.FirstIndex = -1
                 Else
                     AppData.FirstIndex = e.RowIndex
@@ -736,9 +736,9 @@ Partial Public Class FrmMain
         NodeTmp.EnsureVisible()
 
 
-        If AppData.Pages(AppData.CurrentIndex).GetCellCount() > 0 Then
+        If AppData.Pages(AppData.CurrentIndex).GetValueCount() > 0 Then
 
-            NodeTmp = GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(AppData.Pages(AppData.CurrentIndex).GetCellCount() - 1)
+            NodeTmp = GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(AppData.Pages(AppData.CurrentIndex).GetValueCount() - 1)
             NodeTmp.EnsureVisible()
         End If
 
@@ -773,7 +773,7 @@ Partial Public Class FrmMain
 
         AppData.SecondIndex = e.RowIndex
 
-        AppData.Note = AppData.ClassRules(AppData.SecondIndex).GetDefinitionName()
+        AppData.Note = AppData.ClassRules(AppData.SecondIndex).GetRuleName()
 
 
         ShowRuleLinesAndCheckRules(-1)

@@ -141,7 +141,7 @@ Partial Public Class FrmMain
             Return 0
         End If
         For intCounter = 0 To AppData.Mode - 1
-            intTotalNumberOfExpectedResults = intTotalNumberOfExpectedResults + AppData.Pages(intCounter).CountAttributeLinesofColumn
+            intTotalNumberOfExpectedResults = intTotalNumberOfExpectedResults + AppData.Pages(intCounter).GetValueCount
         Next
         Return intTotalNumberOfExpectedResults
     End Function
@@ -222,7 +222,7 @@ Partial Public Class FrmMain
 
         AppData.Note = strNewRuleName
         ' SecondIndex is looked up again by name rather than kept as Limit - 1.
-        AppData.SecondIndex = FileStore.detectRuleIndexOfName(AppData.Note)
+        AppData.SecondIndex = FileStore.GetRuleIndex(AppData.Note)
 
         _suppressSelectionEvents = True
         dataGridViewRules.CurrentCell = dataGridViewRules(0, AppData.SecondIndex)
@@ -383,7 +383,7 @@ Partial Public Class FrmMain
                 With dataGridViewRuleLines
                     ' This runs even while _isExporting is set, so column 3's items always follow
                     ' the attribute. An unknown name (-1) leaves them unchanged.
-                    intColumnIndex = FileStore.ColumnIndexOfName(strColumnValue)
+                    intColumnIndex = FileStore.GetAttributeIndex(strColumnValue)
                     If intColumnIndex <> -1 Then
                         'fix values of column 3
                         rowCol = DirectCast(dataGridViewRuleLines.Rows(e.RowIndex).Cells(3), DataGridViewComboBoxCell)
@@ -391,8 +391,8 @@ Partial Public Class FrmMain
                         ' list.
                         rowCol.Value = String.Empty
                         rowCol.Items.Clear()
-                        For v = 0 To AppData.Pages(intColumnIndex).CountAttributeLinesofColumn - 1
-                            rowCol.Items.Add(AppData.Pages(intColumnIndex).AttributeLine(v).myPropertyVal)
+                        For v = 0 To AppData.Pages(intColumnIndex).GetValueCount - 1
+                            rowCol.Items.Add(AppData.Pages(intColumnIndex).GetValue(v).Key)
                         Next
                     End If
                 End With
@@ -596,7 +596,7 @@ Partial Public Class FrmMain
         ' Column 1 offers the keys of the first AppData.Mode pages.
         DirectCast((dataGridViewRuleLines.Columns(1)), DataGridViewComboBoxColumn).Items.Clear()
         For RowNum = 0 To AppData.Mode - 1
-            DirectCast((dataGridViewRuleLines.Columns(1)), DataGridViewComboBoxColumn).Items.Add(AppData.Pages(RowNum).myPropertyKey)
+            DirectCast((dataGridViewRuleLines.Columns(1)), DataGridViewComboBoxColumn).Items.Add(AppData.Pages(RowNum).GetName)
         Next
 
         ' A rule with no lines still shows one blank row.
@@ -615,7 +615,7 @@ Partial Public Class FrmMain
                     .Item(1, RowNum).Value = AppData.ClassRules(AppData.SecondIndex).GetRuleLine(RowNum).GetAttributeName()
                     .Item(2, RowNum).Value = AppData.ClassRules(AppData.SecondIndex).GetRuleLine(RowNum).GetCompareOp()
 
-                    intColumnIndex = FileStore.ColumnIndexOfName(AppData.ClassRules(AppData.SecondIndex).GetRuleLine(RowNum).GetAttributeName())
+                    intColumnIndex = FileStore.GetAttributeIndex(AppData.ClassRules(AppData.SecondIndex).GetRuleLine(RowNum).GetAttributeName())
 
                     .Item(3, RowNum).Value = AppData.ClassRules(AppData.SecondIndex).GetRuleLine(RowNum).GetValueName()
                     rowCR = DirectCast(dataGridViewRuleLines.Rows(RowNum).Cells(4), DataGridViewComboBoxCell)

@@ -47,9 +47,9 @@ Public NotInheritable Class SourceSet
                 Next
             Case SourceKind.Entries
                 ' CurrentIndex must be a valid page index, because -1 makes the list indexer
-                ' throw. Entries are added as GetEntry returns them, with no Clone call.
-                For ii = 0 To AppData.Pages(CurrentIndex).GetNumberOfEntries() - 1
-                    Entries.Add(AppData.Pages(CurrentIndex).GetEntry(ii))
+                ' throw. Entries are added as GetValue returns them, with no Clone call.
+                For ii = 0 To AppData.Pages(CurrentIndex).GetValueCount() - 1
+                    Entries.Add(AppData.Pages(CurrentIndex).GetValue(ii))
                 Next
                 For ii = 0 To AppData.ClassRules.Count - 1
                     ClassRules.Add(CType(AppData.ClassRules(ii).DeepCopy(), ONE.ClassRules))

@@ -94,12 +94,12 @@ Public Class frmExportBugzilla
         'Load a list containing the Subheaders for each Test
         For l_Count_Detail = 0 To AppData.Pages.Count - 1
             ' Each substep adds one header, so a page with no substeps adds no column.
-            For l_Count_Main = 0 To AppData.Pages(l_Count_Detail).SubstepCount - 1
+            For l_Count_Main = 0 To AppData.Pages(l_Count_Detail).GetValueCount - 1
 
                 With l_List_DetailHeader
                     Dim l_SubHeader As New ExportColumn
-                    l_SubHeader.ColumnName = AppData.Pages(l_Count_Detail).Title
-                    l_SubHeader.ColumnValue = AppData.Pages(l_Count_Detail).SubHeader(l_Count_Main).Description
+                    l_SubHeader.ColumnName = AppData.Pages(l_Count_Detail).GetName
+                    l_SubHeader.ColumnValue = AppData.Pages(l_Count_Detail).GetValue(l_Count_Main).Key
                     .Add(l_SubHeader)
                 End With
 
@@ -109,15 +109,15 @@ Public Class frmExportBugzilla
         For l_Count_Detail = 0 To AppData.ClassRules.Count - 1
             ' An empty summary gives an empty value. Otherwise the value is the summary with a
             ' NOTE prefix and a trailing line break.
-            If AppData.ClassRules(l_Count_Detail).Format_Summary = String.Empty Then
+            If AppData.ClassRules(l_Count_Detail).GetInformation = String.Empty Then
                 str_Temp_Main = String.Empty
             Else
-                str_Temp_Main = "NOTE:  " + AppData.ClassRules(l_Count_Detail).Format_Summary + vbCrLf
+                str_Temp_Main = "NOTE:  " + AppData.ClassRules(l_Count_Detail).GetInformation + vbCrLf
             End If
 
             With l_List_MainHeader
                 Dim l_MainHeader As New ExportParameter
-                l_MainHeader.ParameterName = AppData.ClassRules(l_Count_Detail).Ist_Number
+                l_MainHeader.ParameterName = AppData.ClassRules(l_Count_Detail).GetRuleName
                 l_MainHeader.ParameterValue = str_Temp_Main
                 .Add(l_MainHeader)
             End With

@@ -56,10 +56,10 @@ Public Class frmExportZeta
             '- 한개 노트 안에 포함된 레슨 수와 몇 번째 레슨에 속한 노트인지를 구하기 위해
             '  음표 수식 길이만큼 수량이 추가됨.
             For i As Integer = 0 To AppData.Pages.Count - 1
-                For j As Integer = 0 To AppData.Pages(i).GetLetterCount - 1
+                For j As Integer = 0 To AppData.Pages(i).GetValueCount - 1
                     ' One entry per letter record, page by page; this order must match the letter
                     ' column order of the query.
-                    _LetterList.Add(New SourceColumn With {.TableName = AppData.Pages(i).GetNTCD, .ColumnName = AppData.Pages(i).GetLetterRecod(j).LetterString})
+                    _LetterList.Add(New SourceColumn With {.TableName = AppData.Pages(i).GetName, .ColumnName = AppData.Pages(i).GetValue(j).Key})
                 Next
             Next
 
@@ -67,8 +67,8 @@ Public Class frmExportZeta
             For i As Integer = 0 To AppData.ClassRules.Count - 1
                 ' An empty score name gives an empty comment; otherwise the name is wrapped as
                 ' $TX:name$.
-                If AppData.ClassRules(i).GetScoreName = String.Empty Then _LetterCodeName = String.Empty Else _LetterCodeName = "$TX:" & AppData.ClassRules(i).GetScoreName & "$"
-                _ScoreList.Add(New ColumnComment With {.ColumnName = AppData.ClassRules(i).GetNTCD, .CommentText = _LetterCodeName})
+                If AppData.ClassRules(i).GetInformation = String.Empty Then _LetterCodeName = String.Empty Else _LetterCodeName = "$TX:" & AppData.ClassRules(i).GetInformation & "$"
+                _ScoreList.Add(New ColumnComment With {.ColumnName = AppData.ClassRules(i).GetRuleName, .CommentText = _LetterCodeName})
             Next
             ' This blank entry adds one more score column to the read range; a "-" there writes
             ' "->" with no name.

@@ -18,27 +18,27 @@ Partial Public Module AppData
     Public Offset As Integer = 0
     Public Mode As Integer = 0
     Public Width As Integer = 0
-    Public Height As Integer
-    Public Depth As Integer = 0
+    Public DefinedCount As Integer
+    Public ValueCount As Integer = 0
     Public Limit As Integer = 0
     Public Level As Integer = 0
-    Public IsPaused As Boolean = False
+    Public IsResultUpToDate As Boolean = False
     Public IsDebug As Boolean = False
-    Public [Step] As Integer = 1
-    Public DelayMs As Integer = 1000
+    Public PageStart As Integer = 1
+    Public PageSize As Integer = 1000
     Public IntervalMs As Integer = 1000
-    Public Name As String = String.Empty
-    Public DataFolder As String = String.Empty
+    Public ResultQuery As String = String.Empty
+    Public NotesText As String = String.Empty
     ''' <summary>
     ''' A value of -1 means nothing is selected. SourceSet copies these indexes when it is
     ''' constructed.
     ''' </summary>
     Public CurrentIndex As Integer = -1
-    Public Label As String = String.Empty
-    Public FirstIndex As Integer = -1
+    Public AttributeName As String = String.Empty
+    Public ValueIndex As Integer = -1
     Public SecondIndex As Integer = -1
-    Public Note As String = String.Empty
-    Public LastIndex As Integer = -1
+    Public RuleName As String = String.Empty
+    Public RuleLineIndex As Integer = -1
     Public Buffers As ArrayList()
     Public Lines As String()
     ''' <summary>
@@ -50,21 +50,21 @@ Partial Public Module AppData
     ''' Elapsed fires on a thread pool thread, not the UI thread.
     ''' </summary>
     Friend WithEvents MyTimer As System.Timers.Timer = New System.Timers.Timer()
-    Public ServerUrl As String
+    Public ProjectName As String
     Public UserName As String
-    Public Token As String
+    Public ProjectPath As String
     Public Database As SQLiteConnection
-    Public BackupPath As String
-    Public LogPath As String
+    Public WorkingFileName As String
+    Public WorkingFilePrefix As String
     Public TempPath As String
-    Public IsOnline As Boolean = False
-    Public IsReady As Boolean = False
-    Public IsDirty As Boolean = False
+    Public IsModified As Boolean = False
+    Public IsBusy As Boolean = False
+    Public IsResetting As Boolean = False
     ''' <summary>
     ''' Both lists hold SourceSet snapshots.
     ''' </summary>
-    Public Jobs As List(Of SourceSet) = New List(Of SourceSet)
-    Public PendingJobs As List(Of SourceSet) = New List(Of SourceSet)
+    Public UndoSnapshots As List(Of SourceSet) = New List(Of SourceSet)
+    Public RedoSnapshots As List(Of SourceSet) = New List(Of SourceSet)
 
     Partial Public NotInheritable Class NameValue
         Implements ICloneable

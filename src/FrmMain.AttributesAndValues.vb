@@ -35,11 +35,11 @@ Partial Public Class FrmMain
 
         FontB = New Font(GetNodeTree().Font, FontStyle.Bold)
 
-        Me.Text = AppData.ServerUrl
+        Me.Text = AppData.ProjectName
         ' Clearing first restarts node indexes at 0 so they match list indexes.
         GetNodeTree().Nodes.Clear()
-        GetNodeTree().Nodes.Add(AppData.ServerUrl)
-        GetNodeTree().Nodes(0).ToolTipText = AppData.Token
+        GetNodeTree().Nodes.Add(AppData.ProjectName)
+        GetNodeTree().Nodes(0).ToolTipText = AppData.ProjectPath
 
         ' Populate Attributes
         GetNodeTree().Nodes(0).Nodes.Add(ResourceStrings.LookupString(1961117249))
@@ -89,7 +89,7 @@ Partial Public Class FrmMain
         Dim iAttribute As Integer
 
 
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Exit Sub
         End If
 
@@ -103,7 +103,7 @@ Partial Public Class FrmMain
         ' Undo is recorded before the change so it holds the previous state. A new edit makes the
         ' redo history invalid, so it is emptied.
         addUNDO(AppData.SourceKind.iModifyAttributes) ' Do UNDO
-        AppData.PendingJobs.Clear() : disableREDO() ' Clear REDO Buffer
+        AppData.RedoSnapshots.Clear() : disableREDO() ' Clear REDO Buffer
         ResultIsUpToDate(False)
 
         Dim nAttributes As PageData
@@ -161,8 +161,8 @@ Partial Public Class FrmMain
         End With
 
 
-        AppData.Label = tmpString
-        AppData.CurrentIndex = FileStore.GetAttributeIndex(AppData.Label)
+        AppData.AttributeName = tmpString
+        AppData.CurrentIndex = FileStore.GetAttributeIndex(AppData.AttributeName)
 
         ' Setting CurrentCell and Selected raises the grid's selection events. The flag marks
         ' these changes as made by code and is cleared right after.
@@ -179,7 +179,7 @@ Partial Public Class FrmMain
 
     Private Sub RemoveAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles AttributeButtonTwo.Click
 
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Exit Sub
         End If
 
@@ -226,7 +226,7 @@ Partial Public Class FrmMain
         End If
 
         addUNDO(AppData.SourceKind.iModifyAttributes) ' Do UNDO
-        AppData.PendingJobs.Clear() : disableREDO() ' Clear REDO Buffer
+        AppData.RedoSnapshots.Clear() : disableREDO() ' Clear REDO Buffer
 
         AppData.Mode = AppData.Mode - 1
         ResultIsUpToDate(False)
@@ -263,7 +263,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub BeginAttributeEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles DataGridViewAttributes.CellBeginEdit
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             e.Cancel = True
             Exit Sub
 
@@ -271,7 +271,7 @@ Partial Public Class FrmMain
 
         AppData.CurrentIndex = e.RowIndex
         ' -1 clears the value selection, since the attribute under edit may change.
-        AppData.FirstIndex = -1
+        AppData.ValueIndex = -1
         setEditMode(True)
         addUNDO(AppData.SourceKind.iModifyAttributes) ' Do UNDO
 
@@ -425,11 +425,11 @@ Partial Public Class FrmMain
             GetRuleGrid().Rows.Clear()
 
             If AppData.Mode > 0 Then
-                ' Depth holds the value count, and ValidateValueName loops up to it.
-                AppData.Depth = AppData.Pages(AppData.CurrentIndex).GetValueCount()
+                ' ValueCount holds the value count, and ValidateValueName loops up to it.
+                AppData.ValueCount = AppData.Pages(AppData.CurrentIndex).GetValueCount()
 
-                If AppData.Depth > 0 Then
-                    For nValue = 0 To AppData.Depth - 1
+                If AppData.ValueCount > 0 Then
+                    For nValue = 0 To AppData.ValueCount - 1
                         GetRuleGrid().Rows.Add()
 
                         With GetRuleGrid()
@@ -514,12 +514,12 @@ Partial Public Class FrmMain
 
         ' Remove Value from Attribute
 
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Exit Sub
         End If
 
-        ' FirstIndex is the value row last begun for editing, and -1 means none.
-        If AppData.FirstIndex = -1 Then
+        ' ValueIndex is the value row last begun for editing, and -1 means none.
+        If AppData.ValueIndex = -1 Then
             Exit Sub
         End If
 
@@ -534,7 +534,7 @@ Partial Public Class FrmMain
 
         ' A value still named by rule lines may not be removed. This check runs before the undo
         ' entry, so a refused removal leaves no undo step.
-        Dim sDataOld As List(Of String) = FileStore.GetUsedValues(AppData.Pages(AppData.CurrentIndex).GetName(), AppData.Pages(AppData.CurrentIndex).GetValue(AppData.FirstIndex).Key)
+        Dim sDataOld As List(Of String) = FileStore.GetUsedValues(AppData.Pages(AppData.CurrentIndex).GetName(), AppData.Pages(AppData.CurrentIndex).GetValue(AppData.ValueIndex).Key)
 
         If sDataOld.Count > 0 Then
             Dim msg As New frmError()
@@ -557,24 +557,24 @@ Partial Public Class FrmMain
 
 
         addUNDO(AppData.SourceKind.iModifyValues) ' Do UNDO
-        AppData.PendingJobs.Clear() : disableREDO() ' Clear REDO Buffer
+        AppData.RedoSnapshots.Clear() : disableREDO() ' Clear REDO Buffer
 
-        AppData.Pages(AppData.CurrentIndex).RemoveValue(AppData.FirstIndex)
+        AppData.Pages(AppData.CurrentIndex).RemoveValue(AppData.ValueIndex)
 
 
-        GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(AppData.FirstIndex).Remove()
+        GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(AppData.ValueIndex).Remove()
 
         If AppData.Pages(AppData.CurrentIndex).GetValueCount() = 0 Then
-            AppData.FirstIndex = -1
+            AppData.ValueIndex = -1
         End If
         ShowValues()
 
         ' The row above the removed one is selected. Example: removing row 2 selects row 1, while
-        ' removing row 0 selects nothing because FirstIndex 0 fails the test.
-        If AppData.FirstIndex > 0 Then
+        ' removing row 0 selects nothing because ValueIndex 0 fails the test.
+        If AppData.ValueIndex > 0 Then
 
-            GetRuleGrid().Rows(AppData.FirstIndex - 1).Selected = True
-            GetRuleGrid().Item(0, AppData.FirstIndex - 1).Selected = True
+            GetRuleGrid().Rows(AppData.ValueIndex - 1).Selected = True
+            GetRuleGrid().Item(0, AppData.ValueIndex - 1).Selected = True
 
 
         End If
@@ -598,14 +598,14 @@ Partial Public Class FrmMain
 
     Private Sub BeginValueEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles GetRuleGrid.CellBeginEdit
 
-        If AppData.IsReady Or AppData.CurrentIndex = -1 Then
+        If AppData.IsBusy Or AppData.CurrentIndex = -1 Then
             e.Cancel = True
 
         Else
 
             setEditMode(True)
-            ' FirstIndex records the row under edit, and RemoveValueClick removes that row.
-            AppData.FirstIndex = e.RowIndex
+            ' ValueIndex records the row under edit, and RemoveValueClick removes that row.
+            AppData.ValueIndex = e.RowIndex
             addUNDO(AppData.SourceKind.iModifyValues) ' Do UNDO
         End If
 
@@ -647,7 +647,7 @@ Partial Public Class FrmMain
             ' change.
             CancelUndoEntry()
             GetRuleGrid().CancelEdit()
-            AppData.Depth = AppData.Pages(AppData.CurrentIndex).GetValueCount()
+            AppData.ValueCount = AppData.Pages(AppData.CurrentIndex).GetValueCount()
             GetRuleGrid().Rows(e.RowIndex).ErrorText = String.Empty
             GetLabelEight().Text = String.Empty
 
@@ -677,7 +677,7 @@ Partial Public Class FrmMain
             GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes.Add(sValueName)
             GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(e.RowIndex).ToolTipText = sValueDescription
 
-            AppData.FirstIndex = e.RowIndex
+            AppData.ValueIndex = e.RowIndex
 
         Else
 
@@ -728,8 +728,8 @@ Partial Public Class FrmMain
 
         EnsureLineNodesVisible()
 
-        ' Depth is refreshed so ValidateValueName sees an appended row.
-        AppData.Depth = AppData.Pages(AppData.CurrentIndex).GetValueCount()
+        ' ValueCount is refreshed so ValidateValueName sees an appended row.
+        AppData.ValueCount = AppData.Pages(AppData.CurrentIndex).GetValueCount()
         GetRuleGrid().Rows(e.RowIndex).ErrorText = String.Empty
         GetLabelEight().Text = String.Empty
 
@@ -768,7 +768,7 @@ Partial Public Class FrmMain
 
         ' The row being edited is skipped so a value may keep its own name. e.Cancel keeps the
         ' cell in edit until the name is unique.
-        For counter = 0 To AppData.Depth - 1
+        For counter = 0 To AppData.ValueCount - 1
             If AppData.Pages(AppData.CurrentIndex).GetValue(counter).Key = newValue And counter <> row Then
                 GetRuleGrid().Rows(e.RowIndex).ErrorText = ResourceStrings.LookupString(1961122680)
                 GetLabelEight().Text = ResourceStrings.LookupString(1961122680)
@@ -799,7 +799,7 @@ Partial Public Class FrmMain
 
         ' The new ruleset is a copy of the selected one, so SecondIndex -1 (none selected) stops
         ' the add.
-        If AppData.SecondIndex = -1 Or AppData.IsReady Then
+        If AppData.SecondIndex = -1 Or AppData.IsBusy Then
             Exit Sub
         End If
 
@@ -810,7 +810,7 @@ Partial Public Class FrmMain
         End If
 
         addUNDO(AppData.SourceKind.iModifyRuleSets) ' Do UNDO
-        AppData.PendingJobs.Clear() : disableREDO() ' Clear REDO Buffer
+        AppData.RedoSnapshots.Clear() : disableREDO() ' Clear REDO Buffer
 
 
         ' Copy source RuleSet
@@ -885,14 +885,14 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub BeginRuleEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles dataGridViewRules.CellBeginEdit
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             e.Cancel = True
             Exit Sub
         End If
 
         AppData.SecondIndex = e.RowIndex
         ' -1 clears the selected rule line, since the ruleset under edit may change.
-        AppData.LastIndex = -1
+        AppData.RuleLineIndex = -1
 
         setEditMode(True)
         addUNDO(AppData.SourceKind.iModifyRuleSets)

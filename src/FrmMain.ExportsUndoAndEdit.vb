@@ -139,13 +139,13 @@ Partial Public Class FrmMain
 
             Dim rule As SQLiteCommand
             ' In debug mode a looked-up suffix is appended to the query text. Otherwise
-            ' AppData.Name is run as is.
+            ' AppData.ResultQuery is run as is.
             If AppData.IsDebug Then
                 rule = New SQLiteCommand(AppData.Database)
-                rule.CommandText = AppData.Name & ResourceStrings.LookupString(1961110973)
+                rule.CommandText = AppData.ResultQuery & ResourceStrings.LookupString(1961110973)
             Else
                 rule = New SQLiteCommand(AppData.Database)
-                rule.CommandText = AppData.Name
+                rule.CommandText = AppData.ResultQuery
             End If
 
             Dim reader1 As SQLiteDataReader
@@ -265,9 +265,9 @@ Partial Public Class FrmMain
             'Commands
             command = New SQLiteCommand(AppData.Database)
             If AppData.IsDebug Then
-                command.CommandText = AppData.Name & ResourceStrings.LookupString(1961110973)
+                command.CommandText = AppData.ResultQuery & ResourceStrings.LookupString(1961110973)
             Else
-                command.CommandText = AppData.Name & " order by rul_OrderField ASC"
+                command.CommandText = AppData.ResultQuery & " order by rul_OrderField ASC"
             End If
             adapter.SelectCommand = command
             adapter.Fill(dt)
@@ -376,7 +376,7 @@ Partial Public Class FrmMain
     Private Sub OnExportExcelClick(e As Object, f As EventArgs) Handles AboutMenuItem.Click
 
         ' Export is ignored while edit mode is on.
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Return
         End If
 
@@ -409,11 +409,11 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' This must only follow an addUNDO. On an empty Jobs list, RemoveAt(-1) throws.
+    ''' This must only follow an addUNDO. On an empty UndoSnapshots list, RemoveAt(-1) throws.
     ''' </summary>
     Public Sub CancelUndoEntry()
-        AppData.Jobs.RemoveAt(AppData.Jobs.Count - 1)
-        If AppData.Jobs.Count = 0 Then
+        AppData.UndoSnapshots.RemoveAt(AppData.UndoSnapshots.Count - 1)
+        If AppData.UndoSnapshots.Count = 0 Then
             disableUNDO()
         End If
     End Sub
@@ -423,12 +423,12 @@ Partial Public Class FrmMain
     ''' never stays above 20. Undo is enabled only on the change from 0 to 1.
     ''' </summary>
     Public Sub addUNDO(ByVal jobElement As AppData.SourceKind)
-        AppData.Jobs.Add(New SourceSet(jobElement, String.Empty))
-        Select Case AppData.Jobs.Count
+        AppData.UndoSnapshots.Add(New SourceSet(jobElement, String.Empty))
+        Select Case AppData.UndoSnapshots.Count
             Case 1
                 enableUNDO()
             Case 21
-                AppData.Jobs.RemoveAt(0)
+                AppData.UndoSnapshots.RemoveAt(0)
         End Select
     End Sub
 
@@ -436,8 +436,8 @@ Partial Public Class FrmMain
     ''' Redo history has no cap here. It is cleared when edit mode is switched on.
     ''' </summary>
     Public Sub addREDO(ByVal jobElement As AppData.SourceKind)
-        AppData.PendingJobs.Add(New SourceSet(jobElement, String.Empty))
-        Select Case AppData.PendingJobs.Count
+        AppData.RedoSnapshots.Add(New SourceSet(jobElement, String.Empty))
+        Select Case AppData.RedoSnapshots.Count
             Case 1
                 enableREDO()
         End Select
@@ -451,24 +451,24 @@ Partial Public Class FrmMain
 
         Dim y As SourceSet
 
-        ' While edit mode is on (IsReady True), undo and redo do nothing.
-        If AppData.IsReady Then
+        ' While edit mode is on (IsBusy True), undo and redo do nothing.
+        If AppData.IsBusy Then
             Return
         End If
 
         If action = AppData.HistoryDirection.doUNDO Then
-            If AppData.Jobs.Count = 0 Then
+            If AppData.UndoSnapshots.Count = 0 Then
                 Return
             End If
-            y = AppData.Jobs(AppData.Jobs.Count - 1)
+            y = AppData.UndoSnapshots(AppData.UndoSnapshots.Count - 1)
             ' The opposite-direction entry is added before y's contents are applied, so it is
             ' created while the current state is still in place.
             addREDO(y.Source)
         Else
-            If AppData.PendingJobs.Count = 0 Then
+            If AppData.RedoSnapshots.Count = 0 Then
                 Return
             End If
-            y = AppData.PendingJobs(AppData.PendingJobs.Count - 1)
+            y = AppData.RedoSnapshots(AppData.RedoSnapshots.Count - 1)
             addUNDO(y.Source)
         End If
 
@@ -521,7 +521,7 @@ Partial Public Class FrmMain
                             Me.GetRuleGrid.CurrentCell = Me.GetRuleGrid.Item(0, .ClassIndex)
                             Me.GetRuleGrid.Rows(.ClassIndex).Selected = True
                         End If
-                        AppData.FirstIndex = .ClassIndex
+                        AppData.ValueIndex = .ClassIndex
                         _suppressSelectionEvents = False
                     End If
                     'Rules
@@ -557,7 +557,7 @@ Partial Public Class FrmMain
                             Me.GetRuleGrid.Rows(.ClassIndex).Selected = True
                         End If
 
-                        AppData.FirstIndex = .ClassIndex
+                        AppData.ValueIndex = .ClassIndex
 
                         _suppressSelectionEvents = False
                     End If
@@ -586,7 +586,7 @@ Partial Public Class FrmMain
                             Me.dataGridViewRuleLines.CurrentCell = Me.dataGridViewRuleLines.Item(0, .RuleIndex)
                             Me.dataGridViewRuleLines.Rows(.RuleIndex).Selected = True
                         End If
-                        AppData.LastIndex = .RuleIndex
+                        AppData.RuleLineIndex = .RuleIndex
                         _suppressSelectionEvents = False
                     Else
                         ' With no rule selected, the rule-lines grid is emptied so it does not
@@ -614,7 +614,7 @@ Partial Public Class FrmMain
                             Me.dataGridViewRuleLines.CurrentCell = Me.dataGridViewRuleLines.Item(0, .RuleIndex)
                             Me.dataGridViewRuleLines.Rows(.RuleIndex).Selected = True
                         End If
-                        AppData.LastIndex = .RuleIndex
+                        AppData.RuleLineIndex = .RuleIndex
                         _suppressSelectionEvents = False
                     Else
                         Me.dataGridViewRuleLines.Rows.Clear()
@@ -629,13 +629,13 @@ Partial Public Class FrmMain
         ' Only now is the applied entry removed from the stack it came from. The matching button
         ' is disabled once that stack is empty.
         If action = AppData.HistoryDirection.doUNDO Then
-            AppData.Jobs.RemoveAt(AppData.Jobs.Count - 1)
-            If AppData.Jobs.Count = 0 Then
+            AppData.UndoSnapshots.RemoveAt(AppData.UndoSnapshots.Count - 1)
+            If AppData.UndoSnapshots.Count = 0 Then
                 disableUNDO()
             End If
         Else
-            AppData.PendingJobs.RemoveAt(AppData.PendingJobs.Count - 1)
-            If AppData.PendingJobs.Count = 0 Then
+            AppData.RedoSnapshots.RemoveAt(AppData.RedoSnapshots.Count - 1)
+            If AppData.RedoSnapshots.Count = 0 Then
                 disableREDO()
             End If
         End If
@@ -648,20 +648,20 @@ Partial Public Class FrmMain
     Public Sub setEditMode(ByVal isActive As Boolean)
 
         Me.GetStatusLabelSeven.Visible = isActive
-        AppData.IsReady = isActive
+        AppData.IsBusy = isActive
 
         ' Entering edit mode discards redo history. Leaving it re-enables each button only if its
         ' stack still has entries.
         If isActive Then
-            AppData.PendingJobs.Clear()
+            AppData.RedoSnapshots.Clear()
             disableREDO()
             Me.ToolBar.Enabled = False
             Me.DeleteMenuItem.Enabled = False
         Else
-            If AppData.PendingJobs.Count > 0 Then
+            If AppData.RedoSnapshots.Count > 0 Then
                 enableREDO()
             End If
-            If AppData.Jobs.Count > 0 Then
+            If AppData.UndoSnapshots.Count > 0 Then
                 enableUNDO()
             End If
             Me.ToolBar.Enabled = True
@@ -674,7 +674,7 @@ Partial Public Class FrmMain
     ''' edit mode. It removes the editing control then, so that ends the form's edit mode as well.
     ''' </summary>
     Private Sub OnEditingControlRemoved(sender As Object, e As ControlEventArgs) Handles DataGridViewAttributes.ControlRemoved, GetRuleGrid.ControlRemoved, dataGridViewRules.ControlRemoved, dataGridViewRuleLines.ControlRemoved
-        If AppData.IsReady AndAlso TypeOf e.Control Is IDataGridViewEditingControl AndAlso Not DirectCast(sender, DataGridView).IsCurrentCellInEditMode Then
+        If AppData.IsBusy AndAlso TypeOf e.Control Is IDataGridViewEditingControl AndAlso Not DirectCast(sender, DataGridView).IsCurrentCellInEditMode Then
             setEditMode(False)
         End If
     End Sub
@@ -682,7 +682,7 @@ Partial Public Class FrmMain
 #End Region
 
     Private Sub OnBugzillaExportClick(sender As Object, e As EventArgs) Handles GetToolItemTwo.Click, GetMenuItemThree.Click
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Return
         End If
         Dim expBugzilla As New frmExportBugzilla
@@ -690,7 +690,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub OnZetaExportClick(sender As Object, e As EventArgs) Handles GetToolItemThree.Click, RecentMenuItemLast.Click
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Return
         End If
         Dim expZETA As New frmExportZeta

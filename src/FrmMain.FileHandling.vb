@@ -32,11 +32,11 @@ Partial Public Class FrmMain
 
                 ' CInt(True) is -1 in VB, so each flag is multiplied by -1 to store 1 for True and
                 ' 0 for False.
-                command.CommandText = String.Format(ResourceStrings.LookupString(1961122955), FileStore.EscapeSql(AppData.ServerUrl),
+                command.CommandText = String.Format(ResourceStrings.LookupString(1961122955), FileStore.EscapeSql(AppData.ProjectName),
                                                     CInt(Me.WindowState = FormWindowState.Maximized) * -1,
-                                                    CInt(AppData.Name <> String.Empty) * -1,
-                                                    CInt(AppData.IsPaused) * -1,
-                                                    FileStore.EscapeSql(AppData.DataFolder))
+                                                    CInt(AppData.ResultQuery <> String.Empty) * -1,
+                                                    CInt(AppData.IsResultUpToDate) * -1,
+                                                    FileStore.EscapeSql(AppData.NotesText))
                 command.ExecuteNonQuery()
                 ' Send message to report progress
                 _exportWorker.ReportProgress(10)
@@ -143,9 +143,9 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub OnSaveClick2(sender As Object, e As EventArgs) Handles DeleteButton.Click, RefreshMenuItem.Click
-        ' IsReady is True while StartCalculation's worker runs, so saving and opening are blocked
+        ' IsBusy is True while StartCalculation's worker runs, so saving and opening are blocked
         ' until OnCalculationCompleted clears it.
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Exit Sub
         End If
         Application.UseWaitCursor = True
@@ -156,7 +156,7 @@ Partial Public Class FrmMain
 
     Private Sub OnOpenClick(sender As Object, e As EventArgs) Handles OpenButton.Click, SaveMenuItem.Click
         ' Same guard as saving: no opening while results are being generated.
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Exit Sub
         End If
         OpenONEFile(String.Empty)
@@ -173,9 +173,9 @@ Partial Public Class FrmMain
         Dim Success As Boolean = False
         Dim Increment As Integer = 0
 
-        ' IsOnline is set after every calculation finishes, so replacing the project then asks
+        ' IsModified is set after every calculation finishes, so replacing the project then asks
         ' first. Any answer other than Yes cancels the open.
-        If AppData.IsOnline And CheckUnsavedProject Then
+        If AppData.IsModified And CheckUnsavedProject Then
             If MsgBox(ResourceStrings.LookupString(1961117006) & Environment.NewLine & ResourceStrings.LookupString(1961117382), MsgBoxStyle.YesNo, ResourceStrings.LookupString(1961116873)) <> MsgBoxResult.Yes Then
                 Exit Sub
             End If
@@ -196,33 +196,33 @@ Partial Public Class FrmMain
         ' A path that does not exist falls through silently, with no message.
         If File.Exists(Filename) = True Then
             ' The current project stays as it is until the new file is decrypted.
-            Dim OldToken As String = AppData.Token
-            Dim OldServerUrl As String = AppData.ServerUrl
+            Dim OldToken As String = AppData.ProjectPath
+            Dim OldServerUrl As String = AppData.ProjectName
             Dim OldTempPath As String = AppData.TempPath
             ' Decrypt the newly loaded file
-            AppData.LogPath = IO.Path.GetTempPath & ResourceStrings.LookupString(1961117324)
-            AppData.BackupPath = DateTime.Now.ToString(ResourceStrings.LookupString(1961120681)) & ResourceStrings.LookupString(1961120668)
+            AppData.WorkingFilePrefix = IO.Path.GetTempPath & ResourceStrings.LookupString(1961117324)
+            AppData.WorkingFileName = DateTime.Now.ToString(ResourceStrings.LookupString(1961120681)) & ResourceStrings.LookupString(1961120668)
 
-            AppData.Token = Filename
-            AppData.ServerUrl = IO.Path.GetFileName(AppData.Token)
+            AppData.ProjectPath = Filename
+            AppData.ProjectName = IO.Path.GetFileName(AppData.ProjectPath)
             ' Picks the first temp name that does not exist yet. Each clash raises Increment and
             ' rebuilds the name from the current time, so the loop ends as soon as a free path is
             ' found.
             Do
-                If File.Exists(AppData.LogPath & AppData.BackupPath) Then
+                If File.Exists(AppData.WorkingFilePrefix & AppData.WorkingFileName) Then
                     Increment = Increment + 1
-                    AppData.BackupPath = String.Format(ResourceStrings.LookupString(1961120655), DateTime.Now, Increment)
+                    AppData.WorkingFileName = String.Format(ResourceStrings.LookupString(1961120655), DateTime.Now, Increment)
                 Else
-                    AppData.TempPath = AppData.LogPath & AppData.BackupPath
+                    AppData.TempPath = AppData.WorkingFilePrefix & AppData.WorkingFileName
                     Success = True
                 End If
             Loop While Success = False
-            Dim OriginalFile As FileInfo = New FileInfo(AppData.Token)
+            Dim OriginalFile As FileInfo = New FileInfo(AppData.ProjectPath)
             Try
                 FileStore.DecryptFile(OriginalFile)
             Catch
-                AppData.Token = OldToken
-                AppData.ServerUrl = OldServerUrl
+                AppData.ProjectPath = OldToken
+                AppData.ProjectName = OldServerUrl
                 AppData.TempPath = OldTempPath
                 MsgBox(ResourceStrings.LookupString(1961120612), MsgBoxStyle.Exclamation, ResourceStrings.LookupString(1961120557))
                 Exit Sub
@@ -365,31 +365,31 @@ Partial Public Class FrmMain
             While reader.Read
                 ' If the settings query returns several rows, each field ends up with the value
                 ' from the last row.
-                AppData.ServerUrl = New FileInfo(AppData.Token).Name
+                AppData.ProjectName = New FileInfo(AppData.ProjectPath).Name
                 ' This sets the same state as a successful calculation in OnCalculationCompleted;
                 ' keep the two blocks in step. Both flag columns are compared with the same lookup
                 ' string.
                 If reader(2).ToString = ResourceStrings.LookupString(1961127159) Then
                     resultIsRunning = True
                     FileStore.ClearResultFilters()
-                    AppData.[Step] = 1
-                    AppData.DelayMs = 1000
+                    AppData.PageStart = 1
+                    AppData.PageSize = 1000
                     AppData.IntervalMs = AppData.Width
                     AppData.Level = AppData.Width
                     GetStatusLabelOne.Text = AppData.Width.ToString
                     GetLabelTen.Text = AppData.Level.ToString
-                    GetStatusLabelFive.Text = AppData.Height.ToString
-                    GetStatusLabelThree.Text = (AppData.Width - AppData.Height).ToString
-                    AppData.Name = ResourceStrings.LookupString(1961117579)
+                    GetStatusLabelFive.Text = AppData.DefinedCount.ToString
+                    GetStatusLabelThree.Text = (AppData.Width - AppData.DefinedCount).ToString
+                    AppData.ResultQuery = ResourceStrings.LookupString(1961117579)
                 End If
                 If reader(3).ToString = ResourceStrings.LookupString(1961127159) Then
-                    AppData.IsPaused = True
+                    AppData.IsResultUpToDate = True
                     WarningLinkLabel.ForeColor = Color.Black
                     WarningLinkLabel.Text = ResourceStrings.LookupString(1961121161)
                     GetRecentSlotOne.Enabled = True
                     RecentMenuItem.Enabled = True
                 Else
-                    AppData.IsPaused = False
+                    AppData.IsResultUpToDate = False
                     WarningLinkLabel.ForeColor = Color.DarkRed
                     WarningLinkLabel.Text = ResourceStrings.LookupString(1961118144)
                     GetRecentSlotOne.Enabled = False
@@ -412,7 +412,7 @@ Partial Public Class FrmMain
             GetNodeTree.ExpandAll()
 
             ' Load datagridview for results
-            If resultIsRunning And AppData.IsPaused Then
+            If resultIsRunning And AppData.IsResultUpToDate Then
                 FillDatagridViewResult(True)
                 GetSplitContainer.Visible = True
             End If
@@ -551,7 +551,7 @@ Partial Public Class FrmMain
             ' Prohibit some operations while generating results
             RulesTabs.SelectedIndex = 3
             ' Blocks the save and open handlers until OnCalculationCompleted resets this flag.
-            AppData.IsReady = True
+            AppData.IsBusy = True
             GetToolStripTwo.Visible = False
             GetSplitContainer.Visible = False
             StatusImageLabel.Image = Resources2.GetBitmap36()
@@ -571,19 +571,19 @@ Partial Public Class FrmMain
             ScrollGrid.Rows.Clear()
             ScrollGrid.AllowUserToOrderColumns = False
             ScrollGrid.AllowUserToResizeRows = False
-            AppData.[Step] = 1
-            AppData.DelayMs = 1000
+            AppData.PageStart = 1
+            AppData.PageSize = 1000
 
             AppData.IntervalMs = 0
             ' Width is zeroed before Level copies it, so all four labels start at 0.
             AppData.Width = 0
-            AppData.Height = 0
+            AppData.DefinedCount = 0
             AppData.Level = AppData.Width
 
             GetStatusLabelOne.Text = AppData.Width.ToString
             GetLabelTen.Text = AppData.Level.ToString
-            GetStatusLabelFive.Text = AppData.Height.ToString
-            GetStatusLabelThree.Text = (AppData.Width - AppData.Height).ToString
+            GetStatusLabelFive.Text = AppData.DefinedCount.ToString
+            GetStatusLabelThree.Text = (AppData.Width - AppData.DefinedCount).ToString
             GetToolbarButtonThree.Visible = False
             GetToolbarButtonTwo.Visible = False
             InfoLabel.Visible = False
@@ -627,19 +627,19 @@ Partial Public Class FrmMain
         Else
 
             FileStore.ClearResultFilters()
-            AppData.[Step] = 1
-            AppData.DelayMs = 1000
-            ' The labels derive from Width and Height. For example, Width 120 and Height 20 shows
-            ' 100 in the third label.
+            AppData.PageStart = 1
+            AppData.PageSize = 1000
+            ' The labels derive from Width and DefinedCount. For example, Width 120 and
+            ' DefinedCount 20 shows 100 in the third label.
             AppData.IntervalMs = AppData.Width
             AppData.Level = AppData.Width
 
             GetStatusLabelOne.Text = AppData.Width.ToString
             GetLabelTen.Text = AppData.Level.ToString
-            GetStatusLabelFive.Text = AppData.Height.ToString
-            GetStatusLabelThree.Text = (AppData.Width - AppData.Height).ToString
+            GetStatusLabelFive.Text = AppData.DefinedCount.ToString
+            GetStatusLabelThree.Text = (AppData.Width - AppData.DefinedCount).ToString
 
-            AppData.Name = ResourceStrings.LookupString(1961117579)
+            AppData.ResultQuery = ResourceStrings.LookupString(1961117579)
 
             FillDatagridViewResult(True)
             GetSplitContainer.Visible = True
@@ -652,8 +652,8 @@ Partial Public Class FrmMain
         End If
         ' These two run on every outcome: a later open asks before replacing the project, and save
         ' and open are allowed again.
-        AppData.IsOnline = True
-        AppData.IsReady = False
+        AppData.IsModified = True
+        AppData.IsBusy = False
 
     End Sub
 

@@ -6,9 +6,9 @@ Partial Public Class FrmMain
 
     Private Sub ApplyFilters(sender As SwatchPicker, state As Integer)
 
-        ' Filters are ignored while AppData.IsReady is set; most handlers below use the same
+        ' Filters are ignored while AppData.IsBusy is set; most handlers below use the same
         ' guard.
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         Dim choosen As String = ""
 
@@ -72,9 +72,9 @@ Partial Public Class FrmMain
 
             GetLabelTen().Text = AppData.Width.ToString
 
-            AppData.[Step] = 1
+            AppData.PageStart = 1
             AppData.IntervalMs = AppData.Width
-            AppData.DelayMs = 1000
+            AppData.PageSize = 1000
 
             GetToolbarButtonFour().Enabled = False
             GetToolbarButtonFive().Enabled = False
@@ -82,7 +82,7 @@ Partial Public Class FrmMain
         Else
             GetToolbarButtonFive().Enabled = True
 
-            If AppData.IsPaused And Not needTogelControl Then
+            If AppData.IsResultUpToDate And Not needTogelControl Then
                 GetToolbarButtonFour().Enabled = True
             Else
                 GetToolbarButtonFour().Enabled = False
@@ -106,14 +106,14 @@ Partial Public Class FrmMain
             ' Level keeps the same total as IntervalMs.
             AppData.Level = AppData.IntervalMs
 
-            AppData.[Step] = 1
+            AppData.PageStart = 1
 
             ' The page size is the smaller of the row count and 1000, so 350 rows give a single
             ' page of 350.
             If AppData.IntervalMs <= 1000 Then
-                AppData.DelayMs = AppData.IntervalMs
+                AppData.PageSize = AppData.IntervalMs
             Else
-                AppData.DelayMs = 1000
+                AppData.PageSize = 1000
             End If
 
             ' DISTINCT applies to the whole INTERSECT chain, not to a single subquery.
@@ -121,8 +121,8 @@ Partial Public Class FrmMain
 
         End If
 
-        ' FillDatagridViewResult runs the query stored in AppData.Name.
-        AppData.Name = choosen
+        ' FillDatagridViewResult runs the query stored in AppData.ResultQuery.
+        AppData.ResultQuery = choosen
 
         FillDatagridViewResult(False)
 
@@ -251,7 +251,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub OnResetFiltersClick(sender As Object, e As EventArgs) Handles GetToolbarButtonFive.Click
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         GetToolbarButtonFive().Enabled = False
 
@@ -267,14 +267,14 @@ Partial Public Class FrmMain
 
         GetLabelTen().Text = AppData.Width.ToString
 
-        AppData.[Step] = 1
+        AppData.PageStart = 1
         AppData.IntervalMs = AppData.Width
-        AppData.DelayMs = 1000
+        AppData.PageSize = 1000
 
         GetToolbarButtonFour().Enabled = False
 
         GetLabelTen().Text = AppData.Width.ToString
-        AppData.Name = "SELECT NULL Nummer, NULL Element_beschrijving, NULL Regel, NULL Omschrijving, NULL Regelregel, NULL Regeltype, NULL IngangsDatum, NULL EindDatum, NULL Aspect1, NULL Waarde1, NULL Aspect2, NULL Waarde2, NULL Aspect3, NULL Waarde3, NULL Aspect4, NULL Waarde4 UNION ALL SELECT NULL Nummer, NULL Element_beschrijving, NULL Regel, NULL Omschrijving, NULL Regelregel, NULL Regeltype, NULL IngangsDatum, NULL EindDatum, NULL Aspect1, NULL Waarde1, NULL Aspect2, NULL Waarde2, NULL Aspect3, NULL Waarde3, NULL Aspect4, NULL Waarde4 WHERE 1=0"
+        AppData.ResultQuery = "SELECT NULL Nummer, NULL Element_beschrijving, NULL Regel, NULL Omschrijving, NULL Regelregel, NULL Regeltype, NULL IngangsDatum, NULL EindDatum, NULL Aspect1, NULL Waarde1, NULL Aspect2, NULL Waarde2, NULL Aspect3, NULL Waarde3, NULL Aspect4, NULL Waarde4 UNION ALL SELECT NULL Nummer, NULL Element_beschrijving, NULL Regel, NULL Omschrijving, NULL Regelregel, NULL Regeltype, NULL IngangsDatum, NULL EindDatum, NULL Aspect1, NULL Waarde1, NULL Aspect2, NULL Waarde2, NULL Aspect3, NULL Waarde3, NULL Aspect4, NULL Waarde4 WHERE 1=0"
 
         FillDatagridViewResult(False)
     End Sub
@@ -293,13 +293,13 @@ Partial Public Class FrmMain
 
     Private Sub OnRefreshRequested(sender As Object, e As EventArgs)
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
     End Sub
 
     Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles GetHelpItemSecond.Click, ExportMenuItem.Click
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         ExportRulesToXml()
 
@@ -307,7 +307,7 @@ Partial Public Class FrmMain
 
     Private Sub OnExportClick(sender As Object, e As EventArgs) Handles GetHelpItemThird.Click
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         ExportRulesToExcel()
 
@@ -315,8 +315,8 @@ Partial Public Class FrmMain
 
     Private Sub OnAddRuleClick(sender As Object, e As EventArgs) Handles GetToolbarButtonFour.Click
 
-        ' New rules are made only while AppData.IsPaused is set and AppData.IsReady is not.
-        If Not AppData.IsPaused Or AppData.IsReady Then Exit Sub
+        ' New rules are made only while AppData.IsResultUpToDate is set and AppData.IsBusy is not.
+        If Not AppData.IsResultUpToDate Or AppData.IsBusy Then Exit Sub
 
         ' While AppData.IsDebug is set, no rule is added once Limit exceeds 4.
         If AppData.IsDebug And AppData.Limit > 4 Then
@@ -454,9 +454,9 @@ Partial Public Class FrmMain
 
     Private Sub CreateNewFile()
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
-        If AppData.IsOnline Then
+        If AppData.IsModified Then
             If MsgBox("U riskeerd het laatste werk niet opgeslagen te hebben" & Environment.NewLine & "Wilt U toch doorgaan?", MsgBoxStyle.YesNo, "NIEUW") <> MsgBoxResult.Yes Then
                 Exit Sub
             End If
@@ -483,39 +483,39 @@ Partial Public Class FrmMain
 
         End Try
 
-        AppData.LogPath = Path.GetTempPath & "One"
-        AppData.BackupPath = "Naamloos"
+        AppData.WorkingFilePrefix = Path.GetTempPath & "One"
+        AppData.WorkingFileName = "Naamloos"
 
         count = 1
 
         ' Picks the first unused name in the temp folder: "OneNaamloos", then "OneNaamloos2",
         ' "OneNaamloos3", and so on.
         Do
-            If File.Exists(AppData.LogPath & AppData.BackupPath) Then
+            If File.Exists(AppData.WorkingFilePrefix & AppData.WorkingFileName) Then
                 count += 1
-                AppData.BackupPath = String.Format("{0}{1}", "Naamloos", count)
+                AppData.WorkingFileName = String.Format("{0}{1}", "Naamloos", count)
             Else
-                AppData.TempPath = AppData.LogPath & AppData.BackupPath
+                AppData.TempPath = AppData.WorkingFilePrefix & AppData.WorkingFileName
                 uniqueFileName = True
             End If
 
         Loop While uniqueFileName = False
 
-        AppData.ServerUrl = AppData.BackupPath
-        ' An empty Token means the file has no save path yet, so the next save asks for one.
-        AppData.Token = String.Empty
+        AppData.ProjectName = AppData.WorkingFileName
+        ' An empty ProjectPath means the file has no save path yet, so the next save asks for one.
+        AppData.ProjectPath = String.Empty
 
         resetAll()
 
         letter = New Font(GetNodeTree().Font, FontStyle.Bold)
 
-        Text = AppData.ServerUrl
+        Text = AppData.ProjectName
 
         ' The node texts and their order matter. OnTreeNodeSelect matches "Aspectklassen" and
         ' sends every other branch to the rules tab.
-        GetNodeTree().Nodes.Add(AppData.ServerUrl)
+        GetNodeTree().Nodes.Add(AppData.ProjectName)
 
-        GetNodeTree().Nodes(0).ToolTipText = AppData.Token
+        GetNodeTree().Nodes(0).ToolTipText = AppData.ProjectPath
 
         GetNodeTree().Nodes(0).Nodes.Add("Aspectklassen")
 
@@ -540,25 +540,25 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub OnPreviousPageClick(sender As Object, e As EventArgs) Handles GetToolbarButtonThree.Click
-        ' Step 1 is the first page, so there is nothing before it.
-        If AppData.[Step] = 1 Or AppData.IsReady Then Exit Sub
-        AppData.[Step] -= 1000
+        ' PageStart 1 is the first page, so there is nothing before it.
+        If AppData.PageStart = 1 Or AppData.IsBusy Then Exit Sub
+        AppData.PageStart -= 1000
         ' Every page before the current one is full, so the size goes back to 1000.
-        AppData.DelayMs = 1000
+        AppData.PageSize = 1000
         FillDatagridViewResult(False)
     End Sub
 
     Private Sub OnNextPageClick(sender As Object, e As EventArgs) Handles GetToolbarButtonTwo.Click
-        ' Step is the 1-based first row of the page, DelayMs the page size (at most 1000) and
+        ' PageStart is the 1-based first row of the page, PageSize the page size (at most 1000) and
         ' IntervalMs the total row count. Example with 2500 rows: pages start at 1, 1001 and 2001.
-        ' The last page gets DelayMs = 2500 - 2001 + 1 = 500, and then 2001 + 500 > 2500 blocks
+        ' The last page gets PageSize = 2500 - 2001 + 1 = 500, and then 2001 + 500 > 2500 blocks
         ' further paging.
-        If (AppData.[Step] + AppData.DelayMs) > AppData.IntervalMs Or AppData.IsReady Then Exit Sub
-        AppData.[Step] += 1000
-        If (AppData.[Step] + 1000) > AppData.IntervalMs Then
-            AppData.DelayMs = (AppData.IntervalMs - AppData.[Step]) + 1
+        If (AppData.PageStart + AppData.PageSize) > AppData.IntervalMs Or AppData.IsBusy Then Exit Sub
+        AppData.PageStart += 1000
+        If (AppData.PageStart + 1000) > AppData.IntervalMs Then
+            AppData.PageSize = (AppData.IntervalMs - AppData.PageStart) + 1
         Else
-            AppData.DelayMs = 1000
+            AppData.PageSize = 1000
         End If
         FillDatagridViewResult(False)
     End Sub
@@ -603,23 +603,23 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub OnTabSelecting(sender As Object, e As TabControlCancelEventArgs) Handles RulesTabs.Selecting
-        ' Tab changes are cancelled while AppData.IsReady is set.
-        If AppData.IsReady Then e.Cancel = True
+        ' Tab changes are cancelled while AppData.IsBusy is set.
+        If AppData.IsBusy Then e.Cancel = True
     End Sub
 
     Private Sub SaveCurrentFile(sender As Object, e As EventArgs) Handles SaveButton.Click, DeleteMenuItem.Click
 
-        ' With no path yet, the dialog asks for one. If it is cancelled, Token stays empty and
+        ' With no path yet, the dialog asks for one. If it is cancelled, ProjectPath stays empty and
         ' nothing is saved.
-        If AppData.Token = String.Empty Then
+        If AppData.ProjectPath = String.Empty Then
             SaveOneFile()
         End If
 
-        If AppData.Token = String.Empty Then
+        If AppData.ProjectPath = String.Empty Then
             Exit Sub
         End If
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         Enabled = False
         StatusTextLabel().Text = "Bestand opslaan..."
@@ -628,7 +628,7 @@ Partial Public Class FrmMain
         Application.DoEvents()
 
         'Check if the file has write permission
-        If (File.GetAttributes(AppData.Token) And FileAttributes.ReadOnly) <> FileAttributes.ReadOnly Then
+        If (File.GetAttributes(AppData.ProjectPath) And FileAttributes.ReadOnly) <> FileAttributes.ReadOnly Then
 
             ' Validation runs before the existing file is deleted and rewritten.
             RunValidationWorker()
@@ -636,12 +636,12 @@ Partial Public Class FrmMain
             Try
                 ' If the existing file cannot be deleted, nothing is written and the old file
                 ' stays as it was. If writing fails, the form comes back with the same message.
-                File.Delete(AppData.Token)
+                File.Delete(AppData.ProjectPath)
 
                 File.Copy(AppData.TempPath, AppData.TempPath & ".delete", True)
                 Dim fi As New FileInfo(AppData.TempPath & ".delete")
                 'ONECrypt
-                FileStore.doCrypt(fi, AppData.Token)
+                FileStore.doCrypt(fi, AppData.ProjectPath)
                 File.Delete(AppData.TempPath & ".delete")
             Catch
                 Enabled = True
@@ -655,9 +655,9 @@ Partial Public Class FrmMain
             Application.UseWaitCursor = False
             Cursor = Cursors.Default
             StatusTextLabel().Text = "Opslaan"
-            ' Clearing IsOnline marks the work as saved. CreateNewFile asks for confirmation only
+            ' Clearing IsModified marks the work as saved. CreateNewFile asks for confirmation only
             ' while it is True.
-            AppData.IsOnline = False
+            AppData.IsModified = False
         Else
             Enabled = True
             Application.UseWaitCursor = False
@@ -671,13 +671,13 @@ Partial Public Class FrmMain
 
     Public Sub SaveOneFile(Optional andOpen As Boolean = False)
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         Dim saveOneDialog As New SaveFileDialog
         saveOneDialog.Filter = "ONE Files (*.one)|*.one"
         saveOneDialog.Title = "Regelbestand opslaan"
         saveOneDialog.DefaultExt = ".one"
-        saveOneDialog.FileName = AppData.ServerUrl
+        saveOneDialog.FileName = AppData.ProjectName
 
         Dim dialog As SaveFileDialog = saveOneDialog
 
@@ -700,16 +700,16 @@ Partial Public Class FrmMain
                 Dim fi As New FileInfo(AppData.TempPath & ".delete")
                 FileStore.doCrypt(fi, dialog.FileName)
                 File.Delete(AppData.TempPath & ".delete")
-                ' Token is set once the file is written, so later saves through SaveCurrentFile
+                ' ProjectPath is set once the file is written, so later saves through SaveCurrentFile
                 ' go straight to this path.
-                AppData.Token = dialog.FileName
+                AppData.ProjectPath = dialog.FileName
 
                 ' With andOpen set, the file just saved is loaded again.
                 If andOpen Then
-                    OpenONEFile(AppData.Token, False, False)
+                    OpenONEFile(AppData.ProjectPath, False, False)
                 End If
 
-                AppData.IsOnline = False
+                AppData.IsModified = False
                 Enabled = True
                 Cursor = Cursors.Default
                 Application.UseWaitCursor = False
@@ -755,7 +755,7 @@ Partial Public Class FrmMain
 
     Private Sub OnTreeNodeSelect(sender As Object, e As TreeViewEventArgs) Handles GetNodeTree.AfterSelect
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         Select Case GetNodeTree().SelectedNode.Level
 
@@ -785,9 +785,9 @@ Partial Public Class FrmMain
                     DataGridViewAttributes.Rows.Item(AppData.CurrentIndex).Selected = True
                     _suppressSelectionEvents = False
                 Else
-                    AppData.Note = GetNodeTree().SelectedNode.Text
+                    AppData.RuleName = GetNodeTree().SelectedNode.Text
 
-                    AppData.SecondIndex = FileStore.getRuleIndex(AppData.Note)
+                    AppData.SecondIndex = FileStore.getRuleIndex(AppData.RuleName)
 
                     _suppressSelectionEvents = True
 
@@ -800,16 +800,16 @@ Partial Public Class FrmMain
                     _suppressSelectionEvents = False
                     ShowRuleLinesAndCheckRules(AppData.SecondIndex)
 
-                    AppData.LastIndex = 0
+                    AppData.RuleLineIndex = 0
 
                 End If
             Case 3
 
                 If GetNodeTree().SelectedNode.Parent.Parent.Text = "Aspectklassen" Then
 
-                    AppData.Label = GetNodeTree().SelectedNode.Parent.Text
+                    AppData.AttributeName = GetNodeTree().SelectedNode.Parent.Text
 
-                    AppData.CurrentIndex = FileStore.GetAttributeIndex(AppData.Label)
+                    AppData.CurrentIndex = FileStore.GetAttributeIndex(AppData.AttributeName)
 
                     _suppressSelectionEvents = True
 
@@ -832,9 +832,9 @@ Partial Public Class FrmMain
 
                 Else
 
-                    AppData.Note = GetNodeTree().SelectedNode.Parent.Text
+                    AppData.RuleName = GetNodeTree().SelectedNode.Parent.Text
 
-                    AppData.SecondIndex = FileStore.getRuleIndex(AppData.Note)
+                    AppData.SecondIndex = FileStore.getRuleIndex(AppData.RuleName)
 
                     _suppressSelectionEvents = True
 
@@ -880,11 +880,11 @@ Partial Public Class FrmMain
                     AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Text)
                     AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
                     ' -1 means the selected node is a page itself, not one of its lines.
-                    AppData.FirstIndex = -1
+                    AppData.ValueIndex = -1
                 Else
                     AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Parent.Text)
                     AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
-                    AppData.FirstIndex = AppData.CurrentPage.GetValueIndex(GetNodeTree().SelectedNode.Text)
+                    AppData.ValueIndex = AppData.CurrentPage.GetValueIndex(GetNodeTree().SelectedNode.Text)
 
                 End If
             Catch ex As Exception
@@ -903,11 +903,11 @@ Partial Public Class FrmMain
             If GetNodeTree().SelectedNode.Level = 0 Then
                 AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Text)
                 AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
-                AppData.FirstIndex = -1
+                AppData.ValueIndex = -1
             Else
                 AppData.CurrentIndex = FileStore.GetAttributeIndex(GetNodeTree().SelectedNode.Parent.Text)
                 AppData.CurrentPage = AppData.Pages(AppData.CurrentIndex)
-                AppData.FirstIndex = AppData.CurrentPage.GetValueIndex(GetNodeTree().SelectedNode.Text)
+                AppData.ValueIndex = AppData.CurrentPage.GetValueIndex(GetNodeTree().SelectedNode.Text)
 
             End If
         Catch ex As Exception

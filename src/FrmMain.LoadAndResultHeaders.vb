@@ -30,9 +30,9 @@ Partial Public Class FrmMain
     End Function
 
     Private Sub ConfirmClose(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Only asks when AppData.IsOnline is set. Any answer other than Yes cancels the close and
+        ' Only asks when AppData.IsModified is set. Any answer other than Yes cancels the close and
         ' leaves the database open.
-        If AppData.IsOnline AndAlso MsgBox(ResourceStrings.LookupString(1961117006) & Environment.NewLine & ResourceStrings.LookupString(1961116921), MsgBoxStyle.YesNo, ResourceStrings.LookupString(1961116873)) <> MsgBoxResult.Yes Then
+        If AppData.IsModified AndAlso MsgBox(ResourceStrings.LookupString(1961117006) & Environment.NewLine & ResourceStrings.LookupString(1961116921), MsgBoxStyle.YesNo, ResourceStrings.LookupString(1961116873)) <> MsgBoxResult.Yes Then
             e.Cancel = True
             Return
         End If
@@ -146,8 +146,8 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub OpenRecentFile(ByVal sender As Object, ByVal e As EventArgs)
-        ' Does nothing while AppData.IsReady is set.
-        If AppData.IsReady Then
+        ' Does nothing while AppData.IsBusy is set.
+        If AppData.IsBusy Then
             Return
         End If
         Dim filePath As String = DirectCast(sender, ToolStripMenuItem).Tag.ToString()

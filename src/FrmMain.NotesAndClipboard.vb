@@ -113,7 +113,7 @@ Partial Public Class FrmMain
         Dim clp As String()
         Dim c As Integer
 
-        If AppData.IsReady Or AppData.CurrentIndex < 0 Then Exit Sub
+        If AppData.IsBusy Or AppData.CurrentIndex < 0 Then Exit Sub
 
         ' Splitting on the characters of NewLine breaks at CR and at LF separately, so a CRLF
         ' paste such as "A\r\nB" gives "A", "", "B". The empty entries are dropped by the
@@ -232,7 +232,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub SaveTextSnapshot(sender As Object, e As EventArgs) Handles GetNoteBox.TextChanged
-        AppData.DataFolder = GetNoteBox().Text
+        AppData.NotesText = GetNoteBox().Text
     End Sub
 
     Private Sub InsertDateAndTime(sender As Object, e As EventArgs) Handles GetButtonSix.Click
@@ -415,7 +415,7 @@ Partial Public Class FrmMain
             addUNDO(AppData.SourceKind.PressCreateNewRuleKey)
 
             ' A new rule drops the pending jobs and the redo history.
-            AppData.PendingJobs.Clear()
+            AppData.RedoSnapshots.Clear()
             disableREDO()
 
             ResultIsUpToDate(False)

@@ -409,20 +409,21 @@ Partial Public Class FrmMain
         Dim idx As Integer = 0
         Dim idxC As Integer = 0
 
-        ' Above 1000 ms results are paged. The query gets Step - 1 and DelayMs, and the label
-        ' shows Step and Step - 1 + DelayMs, e.g. Step 1001 and DelayMs 1000 show 1001 and 2000.
+        ' Above 1000 rows results are paged. The query gets PageStart - 1 and PageSize, and the
+        ' label shows PageStart and PageStart - 1 + PageSize, e.g. PageStart 1001 and PageSize 1000
+        ' show 1001 and 2000.
         If AppData.IntervalMs > 1000 Then
-            InfoLabel().Text = AppData.Step.ToString() & ResourceStrings.LookupString(1961109537) & (AppData.Step - 1 + AppData.DelayMs).ToString()
+            InfoLabel().Text = AppData.PageStart.ToString() & ResourceStrings.LookupString(1961109537) & (AppData.PageStart - 1 + AppData.PageSize).ToString()
 
             GetToolbarButtonThree().Visible = True
             GetToolbarButtonTwo().Visible = True
             InfoLabel().Visible = True
 
-            lsSql = AppData.Name & ResourceStrings.LookupString(1961109531) & (AppData.Step - 1).ToString() & ResourceStrings.LookupString(1961127079) & AppData.DelayMs.ToString()
+            lsSql = AppData.ResultQuery & ResourceStrings.LookupString(1961109531) & (AppData.PageStart - 1).ToString() & ResourceStrings.LookupString(1961127079) & AppData.PageSize.ToString()
 
         Else
 
-            lsSql = AppData.Name
+            lsSql = AppData.ResultQuery
             GetToolbarButtonThree().Visible = False
             GetToolbarButtonTwo().Visible = False
             InfoLabel().Visible = False
@@ -517,11 +518,11 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' Starts a calculation only while AppData.IsReady is False.
+    ''' Starts a calculation only while AppData.IsBusy is False.
     ''' </summary>
     Private Sub RefreshIfEnabled(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitButton.Click, ExitMenuItem.Click, WarningLinkLabel.Click
 
-        If AppData.IsReady Then Exit Sub
+        If AppData.IsBusy Then Exit Sub
 
         StartCalculation()
 
@@ -566,26 +567,25 @@ Partial Public Class FrmMain
     End Function
 
     ''' <summary>
-    ''' IsPaused True means the result is up to date. Passing False always sets IsOnline, even when
-    ''' the state does not change. The labels and buttons change only on a real change.
+    ''' Passing False always sets IsModified, even when the state does not change. The labels and buttons change only on a real change.
     ''' </summary>
     Public Sub ResultIsUpToDate(ByVal value As Boolean)
 
         If Not value Then
-            AppData.IsOnline = True
+            AppData.IsModified = True
         End If
 
-        If value = AppData.IsPaused Then
+        If value = AppData.IsResultUpToDate Then
             Exit Sub
         Else
             If value Then
-                AppData.IsPaused = True
+                AppData.IsResultUpToDate = True
                 WarningLinkLabel().Text = ResourceStrings.LookupString(1961121161)
                 WarningLinkLabel().ForeColor = Color.Black
                 GetRecentSlotOne().Enabled = True
                 RecentMenuItem().Enabled = True
             Else
-                AppData.IsPaused = False
+                AppData.IsResultUpToDate = False
 
                 WarningLinkLabel().Text = ResourceStrings.LookupString(1961118144)
                 WarningLinkLabel().ForeColor = Color.DarkRed
@@ -598,33 +598,33 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' IsDirty stays True while everything is cleared, so the RowEnter handlers skip the row
+    ''' IsResetting stays True while everything is cleared, so the RowEnter handlers skip the row
     ''' changes that the clears cause. It is set back to False at the end.
     ''' </summary>
     Public Sub resetAll()
 
-        AppData.IsDirty = True
+        AppData.IsResetting = True
 
         AppData.Pages.Clear()
         AppData.ClassRules.Clear()
         AppData.Mode = 0
         AppData.Width = 0
-        AppData.Depth = 0
+        AppData.ValueCount = 0
         AppData.Limit = 0
 
         AppData.CurrentIndex = -1
-        AppData.Label = String.Empty
+        AppData.AttributeName = String.Empty
         AppData.SecondIndex = -1
-        AppData.FirstIndex = -1
+        AppData.ValueIndex = -1
         ' These defaults give the unpaged result view, because FillDatagridViewResult pages only
         ' when IntervalMs is above 1000.
-        AppData.Step = 1
-        AppData.DelayMs = 1000
+        AppData.PageStart = 1
+        AppData.PageSize = 1000
         AppData.IntervalMs = 1000
-        AppData.Name = String.Empty
+        AppData.ResultQuery = String.Empty
 
-        AppData.IsOnline = False
-        AppData.IsPaused = True
+        AppData.IsModified = False
+        AppData.IsResultUpToDate = True
 
 
         setEditMode(False)
@@ -668,36 +668,36 @@ Partial Public Class FrmMain
         GetToolbarButtonTwo().Visible = False
         InfoLabel().Visible = False
 
-        AppData.Jobs.Clear()
-        AppData.PendingJobs.Clear()
+        AppData.UndoSnapshots.Clear()
+        AppData.RedoSnapshots.Clear()
 
         'Disable REDO UNDO in toolbar
         disableUNDO()
         disableREDO()
 
-        AppData.IsDirty = False
+        AppData.IsResetting = False
 
     End Sub
 
     ''' <summary>
-    ''' FirstIndex is -1 when no page is current, on the last rule grid row, or when the page has no
+    ''' ValueIndex is -1 when no page is current, on the last rule grid row, or when the page has no
     ''' cells. Otherwise it is the row index, and the tree node is shown.
     ''' </summary>
     Private Sub OnRuleLineCellEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GetRuleGrid.CellEnter
 
         If AppData.CurrentIndex = -1 Then
-            AppData.FirstIndex = -1
+            AppData.ValueIndex = -1
         Else
 
             If e.RowIndex + 1 = GetRuleGrid().Rows.Count Then
 
-                AppData.FirstIndex = -1
+                AppData.ValueIndex = -1
 
             Else
                 If AppData.Pages(AppData.CurrentIndex).GetValueCount() = 0 Then
-                    AppData.FirstIndex = -1
+                    AppData.ValueIndex = -1
                 Else
-                    AppData.FirstIndex = e.RowIndex
+                    AppData.ValueIndex = e.RowIndex
                     EnsureLineNodesVisible()
                 End If
             End If
@@ -707,15 +707,15 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' Skipped while IsReady or IsDirty, so that the grid clears in resetAll do not index into the
+    ''' Skipped while IsBusy or IsResetting, so that the grid clears in resetAll do not index into the
     ''' already emptied Pages.
     ''' </summary>
     Private Sub OnRuleCellSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewAttributes.RowEnter
 
-        If AppData.IsReady Or AppData.IsDirty Then Exit Sub
+        If AppData.IsBusy Or AppData.IsResetting Then Exit Sub
 
         AppData.CurrentIndex = e.RowIndex
-        AppData.Label = AppData.Pages(AppData.CurrentIndex).GetName()
+        AppData.AttributeName = AppData.Pages(AppData.CurrentIndex).GetName()
         EnsureRuleNodeVisible()
         ShowValues()
 
@@ -727,7 +727,7 @@ Partial Public Class FrmMain
     ''' </summary>
     Private Sub EnsureRuleNodeVisible()
 
-        If AppData.IsReady Or _suppressSelectionEvents Then Exit Sub
+        If AppData.IsBusy Or _suppressSelectionEvents Then Exit Sub
 
         Dim NodeTmp As New TreeNode
 
@@ -745,12 +745,12 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' CurrentIndex and FirstIndex must be valid node indices. OnRuleLineCellEnter calls this only
-    ''' after it sets FirstIndex to a row of a page that has cells.
+    ''' CurrentIndex and ValueIndex must be valid node indices. OnRuleLineCellEnter calls this only
+    ''' after it sets ValueIndex to a row of a page that has cells.
     ''' </summary>
     Private Sub EnsureLineNodesVisible()
 
-        If AppData.IsReady Or _suppressSelectionEvents Then Exit Sub
+        If AppData.IsBusy Or _suppressSelectionEvents Then Exit Sub
 
         Dim NodeTmp As New TreeNode
 
@@ -758,7 +758,7 @@ Partial Public Class FrmMain
 
         NodeTmp.EnsureVisible()
 
-        NodeTmp = GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(AppData.FirstIndex)
+        NodeTmp = GetNodeTree().Nodes(0).Nodes(0).Nodes(AppData.CurrentIndex).Nodes(AppData.ValueIndex)
 
         NodeTmp.EnsureVisible()
 
@@ -769,16 +769,16 @@ Partial Public Class FrmMain
     ''' </summary>
     Private Sub OnRuleCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dataGridViewRules.RowEnter
 
-        If AppData.IsReady Or _suppressSelectionEvents Or AppData.IsDirty Then Exit Sub
+        If AppData.IsBusy Or _suppressSelectionEvents Or AppData.IsResetting Then Exit Sub
 
         AppData.SecondIndex = e.RowIndex
 
-        AppData.Note = AppData.ClassRules(AppData.SecondIndex).GetRuleName()
+        AppData.RuleName = AppData.ClassRules(AppData.SecondIndex).GetRuleName()
 
 
         ShowRuleLinesAndCheckRules(-1)
 
-        AppData.LastIndex = 0
+        AppData.RuleLineIndex = 0
 
 
     End Sub

@@ -70,17 +70,17 @@ Partial Public Class FrmMain
 
     Private Sub DeleteRuleClick(sender As Object, e As EventArgs) Handles SecondButton.Click
 
-        ' Nothing is edited while AppData.IsReady is set.
-        If AppData.IsReady Then
+        ' Nothing is edited while AppData.IsBusy is set.
+        If AppData.IsBusy Then
             Exit Sub
         End If
 
         If AppData.Limit > 0 Then
 
-            ' The undo snapshot is taken before anything changes. PendingJobs is cleared and redo
+            ' The undo snapshot is taken before anything changes. RedoSnapshots is cleared and redo
             ' disabled on every new change.
             addUNDO(AppData.SourceKind.RULES)
-            AppData.PendingJobs.Clear()
+            AppData.RedoSnapshots.Clear()
             disableREDO()
 
             ResultIsUpToDate(False)
@@ -123,7 +123,7 @@ Partial Public Class FrmMain
                 ' -1 marks that no rule and no line is selected. RuleCellBeginEdit cancels edits
                 ' while SecondIndex is -1.
                 AppData.SecondIndex = -1
-                AppData.LastIndex = -1
+                AppData.RuleLineIndex = -1
             End If
 
         End If
@@ -148,7 +148,7 @@ Partial Public Class FrmMain
 
     Private Sub AddRuleClick2(sender As Object, e As EventArgs) Handles FirstButton.Click
 
-        If AppData.IsReady Then
+        If AppData.IsBusy Then
             Exit Sub
         End If
 
@@ -172,7 +172,7 @@ Partial Public Class FrmMain
 
 
         addUNDO(AppData.SourceKind.RULES)
-        AppData.PendingJobs.Clear()
+        AppData.RedoSnapshots.Clear()
         disableREDO()
 
         'Add new rule
@@ -220,9 +220,9 @@ Partial Public Class FrmMain
             .Item(2, AppData.SecondIndex).Value = AppData.ClassRules(AppData.SecondIndex).GetInformation()
         End With
 
-        AppData.Note = strNewRuleName
+        AppData.RuleName = strNewRuleName
         ' SecondIndex is looked up again by name rather than kept as Limit - 1.
-        AppData.SecondIndex = FileStore.GetRuleIndex(AppData.Note)
+        AppData.SecondIndex = FileStore.GetRuleIndex(AppData.RuleName)
 
         _suppressSelectionEvents = True
         dataGridViewRules.CurrentCell = dataGridViewRules(0, AppData.SecondIndex)
@@ -237,11 +237,11 @@ Partial Public Class FrmMain
 
     Private Sub RuleCellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles dataGridViewRuleLines.CellBeginEdit
 
-        If AppData.IsReady Or AppData.SecondIndex = -1 Then
+        If AppData.IsBusy Or AppData.SecondIndex = -1 Then
             e.Cancel = True
         Else
             setEditMode(True)
-            AppData.LastIndex = e.RowIndex
+            AppData.RuleLineIndex = e.RowIndex
             ' The snapshot is taken when editing starts, before the cell value changes.
             addUNDO(AppData.SourceKind.LINES) 'save for undo before edit is done
         End If
@@ -283,7 +283,7 @@ Partial Public Class FrmMain
         ' Any exception, such as SecondIndex being -1 or fewer line nodes than rows, is ignored,
         ' so only the highlight is skipped.
         Try
-            AppData.LastIndex = e.RowIndex
+            AppData.RuleLineIndex = e.RowIndex
 
             'Re-mark treeview node
             GetNodeTree().Nodes(0).Nodes(1).Nodes(AppData.SecondIndex).Nodes(e.RowIndex).BackColor = Color.CornflowerBlue
@@ -470,12 +470,12 @@ Partial Public Class FrmMain
 
     Private Sub AddRuleLineClick(sender As Object, e As EventArgs) Handles FourthButton.Click
 
-        If AppData.IsReady Or AppData.SecondIndex = -1 Then
+        If AppData.IsBusy Or AppData.SecondIndex = -1 Then
             Exit Sub
         End If
 
         addUNDO(AppData.SourceKind.LINES)
-        AppData.PendingJobs.Clear()
+        AppData.RedoSnapshots.Clear()
         disableREDO()
 
         dataGridViewRuleLines.Rows.Add()
@@ -499,7 +499,7 @@ Partial Public Class FrmMain
         dataGridViewRuleLines(1, AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1).Selected = True
 
 
-        AppData.LastIndex = AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1
+        AppData.RuleLineIndex = AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() - 1
 
 
         CheckRuleLinesValid(True)
@@ -512,17 +512,17 @@ Partial Public Class FrmMain
 
         If AppData.SecondIndex = -1 Then Exit Sub
 
-        If AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() = 0 Or AppData.IsReady Then
+        If AppData.ClassRules(AppData.SecondIndex).GetNumberOfRuleLines() = 0 Or AppData.IsBusy Then
             Exit Sub
         End If
 
-        If AppData.LastIndex = -1 Then Exit Sub
+        If AppData.RuleLineIndex = -1 Then Exit Sub
 
         addUNDO(AppData.SourceKind.LINES)
-        AppData.PendingJobs.Clear()
+        AppData.RedoSnapshots.Clear()
         disableREDO()
 
-        intSelectedLineIndex = AppData.LastIndex
+        intSelectedLineIndex = AppData.RuleLineIndex
 
         ' A rule always keeps at least one line. The only line is not removed; only its and/or is
         ' cleared.
@@ -591,7 +591,7 @@ Partial Public Class FrmMain
         Else
             AppData.SecondIndex = SelectedRuleIndex
         End If
-        AppData.Note = AppData.ClassRules(AppData.SecondIndex).GetRuleName()
+        AppData.RuleName = AppData.ClassRules(AppData.SecondIndex).GetRuleName()
 
         ' Column 1 offers the keys of the first AppData.Mode pages.
         DirectCast((dataGridViewRuleLines.Columns(1)), DataGridViewComboBoxColumn).Items.Clear()

@@ -25,12 +25,12 @@ Public NotInheritable Class SourceSet
     ''' </summary>
     Public Sub New(ByVal action As SourceKind, Optional pRepSecIdx As String = "")
 
-        ' The fields map as follows: ClassIndex takes FirstIndex, LineIndex takes SecondIndex,
-        ' RuleIndex takes LastIndex, GroupIndex takes Mode and EntryIndex takes Limit.
+        ' The fields map as follows: ClassIndex takes ValueIndex, LineIndex takes SecondIndex,
+        ' RuleIndex takes RuleLineIndex, GroupIndex takes Mode and EntryIndex takes Limit.
         SourceIndex = CurrentIndex
-        ClassIndex = FirstIndex
+        ClassIndex = ValueIndex
         LineIndex = SecondIndex
-        RuleIndex = LastIndex
+        RuleIndex = RuleLineIndex
         GroupIndex = Mode
         EntryIndex = Limit
         Source = action
@@ -65,7 +65,7 @@ Public NotInheritable Class SourceSet
                 Next
             Case SourceKind.Folder
                 ' FolderPath is set only for Folder and stays Nothing otherwise.
-                FolderPath = DataFolder
+                FolderPath = NotesText
         End Select
     End Sub
 End Class

@@ -16,8 +16,8 @@ Public NotInheritable Class SwatchPicker
     End Sub
     Public Sub ResetSelection()
         ' The GreenYellow highlight doubles as the selection state. Exits if Button1 already has
-        ' it or AppData.IsReady is True. Unlike Button1_Click, this raises no SelectionChanged.
-        If Button1.BackColor = Color.GreenYellow Or AppData.IsReady = True Then Exit Sub
+        ' it or AppData.IsBusy is True. Unlike Button1_Click, this raises no SelectionChanged.
+        If Button1.BackColor = Color.GreenYellow Or AppData.IsBusy = True Then Exit Sub
         Button1.BackColor = Color.GreenYellow
         Button1.ForeColor = Color.Black
         Button2.BackColor = Color.Black
@@ -29,7 +29,7 @@ Public NotInheritable Class SwatchPicker
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Clicking the already highlighted button does nothing, so SelectionChanged fires only on
         ' a real change.
-        If Button1.BackColor = Color.GreenYellow Or AppData.IsReady = True Then Exit Sub
+        If Button1.BackColor = Color.GreenYellow Or AppData.IsBusy = True Then Exit Sub
         Button1.BackColor = Color.GreenYellow
         Button1.ForeColor = Color.Black
         Button2.BackColor = Color.Black
@@ -41,7 +41,7 @@ Public NotInheritable Class SwatchPicker
         RaiseEvent SelectionChanged(Me, 0)
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If Button2.BackColor = Color.GreenYellow Or AppData.IsReady = True Then Exit Sub
+        If Button2.BackColor = Color.GreenYellow Or AppData.IsBusy = True Then Exit Sub
         Button2.BackColor = Color.GreenYellow
         Button2.ForeColor = Color.Black
         Button1.BackColor = Color.Black
@@ -52,7 +52,7 @@ Public NotInheritable Class SwatchPicker
         RaiseEvent SelectionChanged(Me, 1)
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If Button3.BackColor = Color.GreenYellow Or AppData.IsReady = True Then Exit Sub
+        If Button3.BackColor = Color.GreenYellow Or AppData.IsBusy = True Then Exit Sub
         Button3.BackColor = Color.GreenYellow
         Button3.ForeColor = Color.Black
         Button1.BackColor = Color.Black

@@ -144,9 +144,9 @@ Public Class frmExportBugzilla
                    "If a newer version of the database exists, you may need to manually import " + _
                    "this version of the database, continue to work with the program, and then " + _
                    "export again.", MsgBoxStyle.Information, "Automatic Backup is Enabled")
-            l_Command.CommandText = AppData.Name + ResourceStrings.LookupString(1961127202)
+            l_Command.CommandText = AppData.ResultQuery + ResourceStrings.LookupString(1961127202)
         Else
-            l_Command.CommandText = AppData.Name
+            l_Command.CommandText = AppData.ResultQuery
         End If
 
         l_Reader = l_Command.ExecuteReader

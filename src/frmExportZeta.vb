@@ -78,11 +78,11 @@ Public Class frmExportZeta
             _ZetaCMD = New SQLiteCommand(AppData.Database)
             If AppData.IsDebug Then
                 MsgBox("하나의 노트 안에 포함된 레슨들을 분리하게 됩니다. 레슨 개수가 1보다 크다면 파일 목록에서 '_LEC_XX' 가 파일 이름 뒤에 차례대로 붙은 파일이 생성됩니다.", vbInformation, "notice")
-                ' The debug filter is added to AppData.Name as text, so that statement must end
+                ' The debug filter is added to AppData.ResultQuery as text, so that statement must end
                 ' where an "and" condition can follow.
-                _ZetaCMD.CommandText = AppData.Name & " and nt_LEC_HEADER = 0"
+                _ZetaCMD.CommandText = AppData.ResultQuery & " and nt_LEC_HEADER = 0"
             Else
-                _ZetaCMD.CommandText = AppData.Name
+                _ZetaCMD.CommandText = AppData.ResultQuery
             End If
 
             '- 결과 값을 읽어온다.
@@ -110,7 +110,7 @@ Public Class frmExportZeta
                 ' With lesson 12 this writes "<NT:"12>, the quoted tag followed by the value.
                 _StrWriter.WriteLine("" & _QTT & "<NT:" & _QTT & "" & _LessonNumber & ">")
                 _StrWriter.WriteLine("" & _QTT & "<CO:" & _QTT & "" & _LessonNumber & ">")
-                _StrWriter.WriteLine("" & _QTT & "<CD:" & _QTT & "" & _LessonNumber & ">" & AppData.Token & "")
+                _StrWriter.WriteLine("" & _QTT & "<CD:" & _QTT & "" & _LessonNumber & ">" & AppData.ProjectPath & "")
                 _StrWriter.WriteLine("" & _QTT & "<DF:" & _QTT & ">")
                 _StrWriter.WriteLine("" & _QTT & "<LD:" & _QTT & "" & _GetDate & ">")
                 _StrWriter.WriteLine("" & _QTT & "<DT:" & _QTT & ">")

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The Bugzilla and Zeta export dialogs, run over a table made in the new project's working file
-''' (AppData.Name is the query they export).
+''' (AppData.ResultQuery is the query they export).
 ''' </summary>
 Public Class ExportTests
     Inherits MainFormTest
@@ -20,7 +20,7 @@ Public Class ExportTests
         Using command As New Data.SQLite.SQLiteCommand(table, AppData.Database)
             command.ExecuteNonQuery()
         End Using
-        AppData.Name = query
+        AppData.ResultQuery = query
     End Sub
 
     ''' <summary>Chooses the file, exports and gives the caption of the last message.</summary>

@@ -38,8 +38,8 @@ Public Class FileTests
             CollectionAssert.AreNotEqual(first, IO.File.ReadAllBytes(target))
         End Using
         Assert.IsFalse(IsSqlite(target))
-        Assert.AreEqual(target, AppData.Token)
-        Assert.IsFalse(AppData.IsOnline)
+        Assert.AreEqual(target, AppData.ProjectPath)
+        Assert.IsFalse(AppData.IsModified)
     End Sub
 
     <Test>
@@ -95,7 +95,7 @@ Public Class FileTests
         Dim target = IO.Path.Combine(_folder, "locked.one")
         IO.File.WriteAllText(target, "")
         IO.File.SetAttributes(target, IO.FileAttributes.ReadOnly)
-        AppData.Token = target
+        AppData.ProjectPath = target
         Using watcher As New DialogWatcher()
             Main.SaveButton.PerformClick()
             CollectionAssert.AreEqual({"Kan bestand niet opslaan!"}, watcher.Captions)

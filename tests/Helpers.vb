@@ -104,8 +104,8 @@ Public MustInherit Class MainFormTest
 
     <TearDown>
     Public Sub CloseMainForm()
-        AppData.IsOnline = False
-        AppData.IsReady = False
+        AppData.IsModified = False
+        AppData.IsBusy = False
         Main.Close()
         Main.Dispose()
         Application.DoEvents()

@@ -34,7 +34,7 @@ Public Class NotesTests
     <Test>
     Public Sub TypedNotesAreKeptForSaving()
         Main.GetNoteBox.Text = "Login with PIN"
-        Assert.AreEqual("Login with PIN", AppData.DataFolder)
+        Assert.AreEqual("Login with PIN", AppData.NotesText)
     End Sub
 
     <Test>

@@ -15,7 +15,7 @@ Public Class ResultTests
             CollectionAssert.AreEqual(Enumerable.Repeat(ResourceStrings.LookupString(1961121159), 3), watcher.Captions)
         End Using
         Assert.AreEqual(2, Main.RulesTabs.SelectedIndex)
-        Assert.IsFalse(AppData.IsReady)
+        Assert.IsFalse(AppData.IsBusy)
     End Sub
 
     <Test>
@@ -30,7 +30,7 @@ Public Class ResultTests
             Main.RulesTabs.SelectTab(0)
             Assert.AreEqual(3, Main.RulesTabs.SelectedIndex)
             Dim waited = Stopwatch.StartNew()
-            While AppData.IsReady AndAlso waited.Elapsed.TotalSeconds < 20
+            While AppData.IsBusy AndAlso waited.Elapsed.TotalSeconds < 20
                 Application.DoEvents()
             End While
             CollectionAssert.AreEqual({ResourceStrings.LookupString(1961109602)}, watcher.Messages)

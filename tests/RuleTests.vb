@@ -128,11 +128,11 @@ Public Class RuleTests
     Public Sub LineButtonsDoNothingWithoutARule()
         AddRuleToProject()
         Main.SecondButton.PerformClick()
-        Dim steps = AppData.Jobs.Count
+        Dim steps = AppData.UndoSnapshots.Count
         Main.FourthButton.PerformClick()
         Main.FifthButton.PerformClick()
         Assert.AreEqual(0, Lines().Rows.Count)
-        Assert.AreEqual(steps, AppData.Jobs.Count)
+        Assert.AreEqual(steps, AppData.UndoSnapshots.Count)
     End Sub
 
     <Test>

@@ -241,7 +241,7 @@ Partial Public Class FrmMain
         GetNodeTree().Nodes(0).Nodes(0).Nodes(i).Remove()
 
         ' Update DataGridView. With no current cell, Mono enters no row while removing this one
-        ' (OnRuleCellSelected would read it in the already shortened Pages), and the row selected
+        ' (OnAttributeRowEnter would read it in the already shortened Pages), and the row selected
         ' below is entered, which shows its values.
         DataGridViewAttributes.CurrentCell = Nothing
         DataGridViewAttributes.Rows.RemoveAt(i)
@@ -792,7 +792,7 @@ Partial Public Class FrmMain
 
 
     '############################################ RULES : EVENTS
-    Private Sub AddRuleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionTextButton.Click
+    Private Sub DuplicateRuleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionTextButton.Click
         Dim i As Integer
         Dim newName As String
 
@@ -909,7 +909,7 @@ Partial Public Class FrmMain
         setEditMode(False)
         ResultIsUpToDate(False)
 
-        ExitButton().Enabled = True
+        toolStripButtonGenerateTable().Enabled = True
         FirstButton().Enabled = True
         SecondButton().Enabled = True
 

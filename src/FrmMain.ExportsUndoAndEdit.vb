@@ -373,7 +373,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnExportExcelClick(e As Object, f As EventArgs) Handles AboutMenuItem.Click
+    Private Sub OnExportExcelClick(e As Object, f As EventArgs) Handles toolStripMenuItemXLS.Click
 
         ' Export is ignored while edit mode is on.
         If AppData.IsBusy Then
@@ -389,23 +389,23 @@ Partial Public Class FrmMain
 #Region "UNDO / REDO"
 
     Public Sub enableUNDO()
-        Me.EditItemTwo.Enabled = True
-        Me.RunButton.Enabled = True
+        Me.undoToolStripMenuItem.Enabled = True
+        Me.toolStripButtonUndo.Enabled = True
     End Sub
 
     Public Sub disableUNDO()
-        Me.EditItemTwo.Enabled = False
-        Me.RunButton.Enabled = False
+        Me.undoToolStripMenuItem.Enabled = False
+        Me.toolStripButtonUndo.Enabled = False
     End Sub
 
     Public Sub enableREDO()
-        Me.StopButton.Enabled = True
-        Me.EditItemThree.Enabled = True
+        Me.toolStripButtonRedo.Enabled = True
+        Me.redoToolStripMenuItem.Enabled = True
     End Sub
 
     Public Sub disableREDO()
-        Me.StopButton.Enabled = False
-        Me.EditItemThree.Enabled = False
+        Me.toolStripButtonRedo.Enabled = False
+        Me.redoToolStripMenuItem.Enabled = False
     End Sub
 
     ''' <summary>
@@ -656,7 +656,7 @@ Partial Public Class FrmMain
             AppData.RedoSnapshots.Clear()
             disableREDO()
             Me.ToolBar.Enabled = False
-            Me.DeleteMenuItem.Enabled = False
+            Me.speichernToolStripMenuItem.Enabled = False
         Else
             If AppData.RedoSnapshots.Count > 0 Then
                 enableREDO()
@@ -665,7 +665,7 @@ Partial Public Class FrmMain
                 enableUNDO()
             End If
             Me.ToolBar.Enabled = True
-            Me.DeleteMenuItem.Enabled = True
+            Me.speichernToolStripMenuItem.Enabled = True
         End If
     End Sub
 

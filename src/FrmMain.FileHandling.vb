@@ -142,7 +142,7 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
-    Private Sub OnSaveClick2(sender As Object, e As EventArgs) Handles DeleteButton.Click, RefreshMenuItem.Click
+    Private Sub OnSaveAsClick(sender As Object, e As EventArgs) Handles toolStripButtonSaveAs.Click, speichernUnterToolStripMenuItem.Click
         ' IsBusy is True while StartCalculation's worker runs, so saving and opening are blocked
         ' until OnCalculationCompleted clears it.
         If AppData.IsBusy Then
@@ -154,7 +154,7 @@ Partial Public Class FrmMain
         Application.DoEvents()
     End Sub
 
-    Private Sub OnOpenClick(sender As Object, e As EventArgs) Handles OpenButton.Click, SaveMenuItem.Click
+    Private Sub OnOpenClick(sender As Object, e As EventArgs) Handles OpenButton.Click, toolStripMenuItemOpen.Click
         ' Same guard as saving: no opening while results are being generated.
         If AppData.IsBusy Then
             Exit Sub
@@ -386,14 +386,14 @@ Partial Public Class FrmMain
                     AppData.IsResultUpToDate = True
                     WarningLinkLabel.ForeColor = Color.Black
                     WarningLinkLabel.Text = ResourceStrings.LookupString(1961121161)
-                    GetRecentSlotOne.Enabled = True
-                    RecentMenuItem.Enabled = True
+                    toolStripMenuItemExport.Enabled = True
+                    toolStripComboBoxExport.Enabled = True
                 Else
                     AppData.IsResultUpToDate = False
                     WarningLinkLabel.ForeColor = Color.DarkRed
                     WarningLinkLabel.Text = ResourceStrings.LookupString(1961118144)
-                    GetRecentSlotOne.Enabled = False
-                    RecentMenuItem.Enabled = False
+                    toolStripMenuItemExport.Enabled = False
+                    toolStripComboBoxExport.Enabled = False
                 End If
                 GetNoteBox.Text = reader(4).ToString
             End While

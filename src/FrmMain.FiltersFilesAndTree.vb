@@ -279,13 +279,13 @@ Partial Public Class FrmMain
         FillDatagridViewResult(False)
     End Sub
 
-    Private Sub OnUndoClick(sender As Object, e As EventArgs) Handles RunButton.Click, EditItemTwo.Click
+    Private Sub OnUndoClick(sender As Object, e As EventArgs) Handles toolStripButtonUndo.Click, undoToolStripMenuItem.Click
 
         doUNREDO(AppData.HistoryDirection.Undo)
 
     End Sub
 
-    Private Sub OnRedoClick(sender As Object, e As EventArgs) Handles StopButton.Click, EditItemThree.Click
+    Private Sub OnRedoClick(sender As Object, e As EventArgs) Handles toolStripButtonRedo.Click, redoToolStripMenuItem.Click
 
         doUNREDO(AppData.HistoryDirection.Redo)
 
@@ -297,7 +297,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles GetHelpItemSecond.Click, ExportMenuItem.Click
+    Private Sub OnExportXmlClick(sender As Object, e As EventArgs) Handles GetHelpItemSecond.Click, toolStripMenuItemXML.Click
 
         If AppData.IsBusy Then Exit Sub
 
@@ -313,7 +313,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnAddRuleClick(sender As Object, e As EventArgs) Handles GetToolbarButtonFour.Click
+    Private Sub OnFilterToRuleClick(sender As Object, e As EventArgs) Handles GetToolbarButtonFour.Click
 
         ' New rules are made only while AppData.IsResultUpToDate is set and AppData.IsBusy is not.
         If Not AppData.IsResultUpToDate Or AppData.IsBusy Then Exit Sub
@@ -535,7 +535,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnNewFileClick(sender As Object, e As EventArgs) Handles NewButton.Click, OpenMenuItem.Click
+    Private Sub OnNewFileClick(sender As Object, e As EventArgs) Handles NewButton.Click, toolStripMenuItemNewProject.Click
         CreateNewFile()
     End Sub
 
@@ -607,7 +607,7 @@ Partial Public Class FrmMain
         If AppData.IsBusy Then e.Cancel = True
     End Sub
 
-    Private Sub SaveCurrentFile(sender As Object, e As EventArgs) Handles SaveButton.Click, DeleteMenuItem.Click
+    Private Sub SaveCurrentFile(sender As Object, e As EventArgs) Handles SaveButton.Click, speichernToolStripMenuItem.Click
 
         ' With no path yet, the dialog asks for one. If it is cancelled, ProjectPath stays empty and
         ' nothing is saved.
@@ -727,7 +727,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub OnExitClick(sender As Object, e As EventArgs) Handles ImportMenuItem.Click
+    Private Sub OnExitClick(sender As Object, e As EventArgs) Handles toolStripMenuItemButtonQuit.Click
 
         Application.Exit()
 

@@ -132,20 +132,20 @@ Partial Public Class FrmMain
         Me.OpenButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
         Me.SaveButton = New System.Windows.Forms.ToolStripButton()
-        Me.DeleteButton = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonSaveAs = New System.Windows.Forms.ToolStripButton()
         Me.GetSeparatorAfterHelp = New System.Windows.Forms.ToolStripSeparator()
-        Me.GetRecentSlotOne = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemExport = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetHelpItemSecond = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetHelpItemThird = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetSeparatorBelowHelp = New System.Windows.Forms.ToolStripSeparator()
         Me.GetToolItemTwo = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetToolItemThree = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
-        Me.RunButton = New System.Windows.Forms.ToolStripButton()
-        Me.StopButton = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonUndo = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonRedo = New System.Windows.Forms.ToolStripButton()
         Me.ToolSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
-        Me.ExitButton = New System.Windows.Forms.ToolStripButton()
-        Me.GetRecentDropButton = New System.Windows.Forms.ToolStripDropDownButton()
+        Me.toolStripButtonGenerateTable = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonHelp = New System.Windows.Forms.ToolStripDropDownButton()
         Me.GetSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
         Me.StatusBar = New System.Windows.Forms.StatusStrip()
         Me.StatusTextLabel = New System.Windows.Forms.ToolStripStatusLabel()
@@ -157,29 +157,29 @@ Partial Public Class FrmMain
         Me.GetStatusLabelSeven = New System.Windows.Forms.ToolStripStatusLabel()
         Me.MainMenuBar = New System.Windows.Forms.MenuStrip()
         Me.FileMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.OpenMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemNewProject = New System.Windows.Forms.ToolStripMenuItem()
         Me.FileSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.SaveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemOpen = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.DeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.RefreshMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.speichernToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.speichernUnterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.RecentMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.AboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripComboBoxExport = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemXML = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemXLS = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecentSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.GetMenuItemThree = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecentMenuItemLast = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetSeparatorSix2 = New System.Windows.Forms.ToolStripSeparator()
         Me.GetTemplateMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolsSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.ImportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemButtonQuit = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.toolStripMenuItemGenerateTable = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClipboardSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.EditItemTwo = New System.Windows.Forms.ToolStripMenuItem()
-        Me.EditItemThree = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UndoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.undoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.redoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.hilfeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetMenuItemOne = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetSeparatorNine = New System.Windows.Forms.ToolStripSeparator()
         Me.GetMenuItemTwo = New System.Windows.Forms.ToolStripMenuItem()
@@ -1081,7 +1081,7 @@ Partial Public Class FrmMain
         Me.ToolBar.Font = New System.Drawing.Font(ResourceStrings.LookupString(1961125192), 9.0!)
         Me.ToolBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.ToolBar.ImageScalingSize = New System.Drawing.Size(32, 32)
-        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewButton, Me.OpenButton, Me.ToolSeparatorOne, Me.SaveButton, Me.DeleteButton, Me.GetSeparatorAfterHelp, Me.GetRecentSlotOne, Me.ToolSeparatorTwo, Me.RunButton, Me.StopButton, Me.ToolSeparatorThree, Me.ExitButton, Me.GetRecentDropButton, Me.GetSeparatorThree})
+        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewButton, Me.OpenButton, Me.ToolSeparatorOne, Me.SaveButton, Me.toolStripButtonSaveAs, Me.GetSeparatorAfterHelp, Me.toolStripMenuItemExport, Me.ToolSeparatorTwo, Me.toolStripButtonUndo, Me.toolStripButtonRedo, Me.ToolSeparatorThree, Me.toolStripButtonGenerateTable, Me.toolStripButtonHelp, Me.GetSeparatorThree})
         Me.ToolBar.Location = New System.Drawing.Point(0, 36)
         Me.ToolBar.Name = ResourceStrings.LookupString(1961117851)
         Me.ToolBar.Size = New System.Drawing.Size(1264, 54)
@@ -1108,25 +1108,25 @@ Partial Public Class FrmMain
         Me.SaveButton.Text = ResourceStrings.LookupString(1961118689)
         Me.SaveButton.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.SaveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.DeleteButton.Image = Resources2.GetBitmap34()
-        Me.DeleteButton.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.DeleteButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.DeleteButton.Name = ResourceStrings.LookupString(1961118673)
-        Me.DeleteButton.Size = New System.Drawing.Size(103, 51)
-        Me.DeleteButton.Text = ResourceStrings.LookupString(1961126449)
-        Me.DeleteButton.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-        Me.DeleteButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.toolStripButtonSaveAs.Image = Resources2.GetBitmap34()
+        Me.toolStripButtonSaveAs.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.toolStripButtonSaveAs.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonSaveAs.Name = ResourceStrings.LookupString(1961118673)
+        Me.toolStripButtonSaveAs.Size = New System.Drawing.Size(103, 51)
+        Me.toolStripButtonSaveAs.Text = ResourceStrings.LookupString(1961126449)
+        Me.toolStripButtonSaveAs.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.toolStripButtonSaveAs.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.GetSeparatorAfterHelp.Name = ResourceStrings.LookupString(1961118653)
         Me.GetSeparatorAfterHelp.Size = New System.Drawing.Size(6, 54)
-        Me.GetRecentSlotOne.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetHelpItemSecond, Me.GetHelpItemThird, Me.GetSeparatorBelowHelp, Me.GetToolItemTwo, Me.GetToolItemThree})
-        Me.GetRecentSlotOne.Image = Resources2.GetBitmap18()
-        Me.GetRecentSlotOne.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.GetRecentSlotOne.Name = ResourceStrings.LookupString(1961118630)
-        Me.GetRecentSlotOne.Size = New System.Drawing.Size(87, 54)
-        Me.GetRecentSlotOne.Text = ResourceStrings.LookupString(1961118596)
-        Me.GetRecentSlotOne.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-        Me.GetRecentSlotOne.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.GetRecentSlotOne.ToolTipText = ResourceStrings.LookupString(1961118571)
+        Me.toolStripMenuItemExport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetHelpItemSecond, Me.GetHelpItemThird, Me.GetSeparatorBelowHelp, Me.GetToolItemTwo, Me.GetToolItemThree})
+        Me.toolStripMenuItemExport.Image = Resources2.GetBitmap18()
+        Me.toolStripMenuItemExport.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.toolStripMenuItemExport.Name = ResourceStrings.LookupString(1961118630)
+        Me.toolStripMenuItemExport.Size = New System.Drawing.Size(87, 54)
+        Me.toolStripMenuItemExport.Text = ResourceStrings.LookupString(1961118596)
+        Me.toolStripMenuItemExport.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.toolStripMenuItemExport.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.toolStripMenuItemExport.ToolTipText = ResourceStrings.LookupString(1961118571)
         Me.GetHelpItemSecond.Image = Resources2.GetBitmap16()
         Me.GetHelpItemSecond.Name = ResourceStrings.LookupString(1961118498)
         Me.GetHelpItemSecond.Size = New System.Drawing.Size(372, 38)
@@ -1145,38 +1145,38 @@ Partial Public Class FrmMain
         Me.GetToolItemThree.Text = ResourceStrings.LookupString(1961119183)
         Me.ToolSeparatorTwo.Name = ResourceStrings.LookupString(1961119112)
         Me.ToolSeparatorTwo.Size = New System.Drawing.Size(6, 54)
-        Me.RunButton.Enabled = False
-        Me.RunButton.Image = Resources2.GetBitmap38()
-        Me.RunButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RunButton.Name = ResourceStrings.LookupString(1961119090)
-        Me.RunButton.Size = New System.Drawing.Size(40, 51)
-        Me.RunButton.Text = ResourceStrings.LookupString(1961119068)
-        Me.RunButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.RunButton.ToolTipText = ResourceStrings.LookupString(1961119049)
-        Me.StopButton.Enabled = False
-        Me.StopButton.Image = Resources2.GetBitmap29()
-        Me.StopButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.StopButton.Name = ResourceStrings.LookupString(1961119032)
-        Me.StopButton.Size = New System.Drawing.Size(38, 51)
-        Me.StopButton.Text = ResourceStrings.LookupString(1961119010)
-        Me.StopButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.StopButton.ToolTipText = ResourceStrings.LookupString(1961119007)
+        Me.toolStripButtonUndo.Enabled = False
+        Me.toolStripButtonUndo.Image = Resources2.GetBitmap38()
+        Me.toolStripButtonUndo.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonUndo.Name = ResourceStrings.LookupString(1961119090)
+        Me.toolStripButtonUndo.Size = New System.Drawing.Size(40, 51)
+        Me.toolStripButtonUndo.Text = ResourceStrings.LookupString(1961119068)
+        Me.toolStripButtonUndo.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.toolStripButtonUndo.ToolTipText = ResourceStrings.LookupString(1961119049)
+        Me.toolStripButtonRedo.Enabled = False
+        Me.toolStripButtonRedo.Image = Resources2.GetBitmap29()
+        Me.toolStripButtonRedo.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonRedo.Name = ResourceStrings.LookupString(1961119032)
+        Me.toolStripButtonRedo.Size = New System.Drawing.Size(38, 51)
+        Me.toolStripButtonRedo.Text = ResourceStrings.LookupString(1961119010)
+        Me.toolStripButtonRedo.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.toolStripButtonRedo.ToolTipText = ResourceStrings.LookupString(1961119007)
         Me.ToolSeparatorThree.Name = ResourceStrings.LookupString(1961118980)
         Me.ToolSeparatorThree.Size = New System.Drawing.Size(6, 54)
-        Me.ExitButton.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.ExitButton.Image = Resources2.GetBitmap04()
-        Me.ExitButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ExitButton.Name = ResourceStrings.LookupString(1961118958)
-        Me.ExitButton.Size = New System.Drawing.Size(114, 51)
-        Me.ExitButton.Text = ResourceStrings.LookupString(1961118915)
-        Me.ExitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.GetRecentDropButton.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
-        Me.GetRecentDropButton.Image = Resources2.GetBitmap23()
-        Me.GetRecentDropButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.GetRecentDropButton.Name = ResourceStrings.LookupString(1961118890)
-        Me.GetRecentDropButton.Size = New System.Drawing.Size(95, 51)
-        Me.GetRecentDropButton.Text = ResourceStrings.LookupString(1961118868)
-        Me.GetRecentDropButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.toolStripButtonGenerateTable.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.toolStripButtonGenerateTable.Image = Resources2.GetBitmap04()
+        Me.toolStripButtonGenerateTable.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonGenerateTable.Name = ResourceStrings.LookupString(1961118958)
+        Me.toolStripButtonGenerateTable.Size = New System.Drawing.Size(114, 51)
+        Me.toolStripButtonGenerateTable.Text = ResourceStrings.LookupString(1961118915)
+        Me.toolStripButtonGenerateTable.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.toolStripButtonHelp.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.toolStripButtonHelp.Image = Resources2.GetBitmap23()
+        Me.toolStripButtonHelp.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonHelp.Name = ResourceStrings.LookupString(1961118890)
+        Me.toolStripButtonHelp.Size = New System.Drawing.Size(95, 51)
+        Me.toolStripButtonHelp.Text = ResourceStrings.LookupString(1961118868)
+        Me.toolStripButtonHelp.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.GetSeparatorThree.Name = ResourceStrings.LookupString(1961118843)
         Me.GetSeparatorThree.Size = New System.Drawing.Size(6, 54)
         Me.StatusBar.BackColor = System.Drawing.Color.WhiteSmoke
@@ -1219,49 +1219,49 @@ Partial Public Class FrmMain
         Me.GetStatusLabelSeven.Text = ResourceStrings.LookupString(1961119596)
         Me.GetStatusLabelSeven.Visible = False
         Me.MainMenuBar.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.MainMenuBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenuItem, Me.EditMenuItem, Me.UndoMenuItem})
+        Me.MainMenuBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenuItem, Me.EditMenuItem, Me.hilfeToolStripMenuItem})
         Me.MainMenuBar.Location = New System.Drawing.Point(0, 0)
         Me.MainMenuBar.MinimumSize = New System.Drawing.Size(0, 20)
         Me.MainMenuBar.Name = ResourceStrings.LookupString(1961119577)
         Me.MainMenuBar.Size = New System.Drawing.Size(1264, 20)
         Me.MainMenuBar.TabIndex = 3
         Me.MainMenuBar.Text = ResourceStrings.LookupString(1961119565)
-        Me.FileMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenMenuItem, Me.FileSeparator, Me.SaveMenuItem, Me.EditSeparator, Me.DeleteMenuItem, Me.RefreshMenuItem, Me.ViewSeparator, Me.RecentMenuItem, Me.GetSeparatorSix2, Me.GetTemplateMenuItem, Me.ToolsSeparator, Me.ImportMenuItem})
+        Me.FileMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.toolStripMenuItemNewProject, Me.FileSeparator, Me.toolStripMenuItemOpen, Me.EditSeparator, Me.speichernToolStripMenuItem, Me.speichernUnterToolStripMenuItem, Me.ViewSeparator, Me.toolStripComboBoxExport, Me.GetSeparatorSix2, Me.GetTemplateMenuItem, Me.ToolsSeparator, Me.toolStripMenuItemButtonQuit})
         Me.FileMenuItem.Name = ResourceStrings.LookupString(1961119548)
         Me.FileMenuItem.Size = New System.Drawing.Size(51, 16)
         Me.FileMenuItem.Text = ResourceStrings.LookupString(1961119515)
-        Me.OpenMenuItem.Name = ResourceStrings.LookupString(1961119511)
-        Me.OpenMenuItem.Size = New System.Drawing.Size(166, 22)
-        Me.OpenMenuItem.Text = ResourceStrings.LookupString(1961119465)
+        Me.toolStripMenuItemNewProject.Name = ResourceStrings.LookupString(1961119511)
+        Me.toolStripMenuItemNewProject.Size = New System.Drawing.Size(166, 22)
+        Me.toolStripMenuItemNewProject.Text = ResourceStrings.LookupString(1961119465)
         Me.FileSeparator.Name = ResourceStrings.LookupString(1961119459)
         Me.FileSeparator.Size = New System.Drawing.Size(163, 6)
-        Me.SaveMenuItem.Name = ResourceStrings.LookupString(1961119434)
-        Me.SaveMenuItem.Size = New System.Drawing.Size(166, 22)
-        Me.SaveMenuItem.Text = ResourceStrings.LookupString(1961119414)
+        Me.toolStripMenuItemOpen.Name = ResourceStrings.LookupString(1961119434)
+        Me.toolStripMenuItemOpen.Size = New System.Drawing.Size(166, 22)
+        Me.toolStripMenuItemOpen.Text = ResourceStrings.LookupString(1961119414)
         Me.EditSeparator.Name = ResourceStrings.LookupString(1961119397)
         Me.EditSeparator.Size = New System.Drawing.Size(163, 6)
-        Me.DeleteMenuItem.Name = ResourceStrings.LookupString(1961119372)
-        Me.DeleteMenuItem.Size = New System.Drawing.Size(166, 22)
-        Me.DeleteMenuItem.Text = ResourceStrings.LookupString(1961118689)
-        Me.RefreshMenuItem.Name = ResourceStrings.LookupString(1961119343)
-        Me.RefreshMenuItem.Size = New System.Drawing.Size(166, 22)
-        Me.RefreshMenuItem.Text = ResourceStrings.LookupString(1961126449)
+        Me.speichernToolStripMenuItem.Name = ResourceStrings.LookupString(1961119372)
+        Me.speichernToolStripMenuItem.Size = New System.Drawing.Size(166, 22)
+        Me.speichernToolStripMenuItem.Text = ResourceStrings.LookupString(1961118689)
+        Me.speichernUnterToolStripMenuItem.Name = ResourceStrings.LookupString(1961119343)
+        Me.speichernUnterToolStripMenuItem.Size = New System.Drawing.Size(166, 22)
+        Me.speichernUnterToolStripMenuItem.Text = ResourceStrings.LookupString(1961126449)
         Me.ViewSeparator.Name = ResourceStrings.LookupString(1961119301)
         Me.ViewSeparator.Size = New System.Drawing.Size(163, 6)
-        Me.RecentMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportMenuItem, Me.AboutMenuItem, Me.RecentSeparator, Me.GetMenuItemThree, Me.RecentMenuItemLast})
-        Me.RecentMenuItem.Enabled = False
-        Me.RecentMenuItem.Image = Resources2.GetBitmap18()
-        Me.RecentMenuItem.Name = ResourceStrings.LookupString(1961119276)
-        Me.RecentMenuItem.Size = New System.Drawing.Size(166, 22)
-        Me.RecentMenuItem.Text = ResourceStrings.LookupString(1961118596)
-        Me.ExportMenuItem.Image = Resources2.GetBitmap16()
-        Me.ExportMenuItem.Name = ResourceStrings.LookupString(1961119242)
-        Me.ExportMenuItem.Size = New System.Drawing.Size(356, 22)
-        Me.ExportMenuItem.Text = ResourceStrings.LookupString(1961118468)
-        Me.AboutMenuItem.Image = Resources2.GetBitmap40()
-        Me.AboutMenuItem.Name = ResourceStrings.LookupString(1961116151)
-        Me.AboutMenuItem.Size = New System.Drawing.Size(356, 22)
-        Me.AboutMenuItem.Text = ResourceStrings.LookupString(1961118392)
+        Me.toolStripComboBoxExport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.toolStripMenuItemXML, Me.toolStripMenuItemXLS, Me.RecentSeparator, Me.GetMenuItemThree, Me.RecentMenuItemLast})
+        Me.toolStripComboBoxExport.Enabled = False
+        Me.toolStripComboBoxExport.Image = Resources2.GetBitmap18()
+        Me.toolStripComboBoxExport.Name = ResourceStrings.LookupString(1961119276)
+        Me.toolStripComboBoxExport.Size = New System.Drawing.Size(166, 22)
+        Me.toolStripComboBoxExport.Text = ResourceStrings.LookupString(1961118596)
+        Me.toolStripMenuItemXML.Image = Resources2.GetBitmap16()
+        Me.toolStripMenuItemXML.Name = ResourceStrings.LookupString(1961119242)
+        Me.toolStripMenuItemXML.Size = New System.Drawing.Size(356, 22)
+        Me.toolStripMenuItemXML.Text = ResourceStrings.LookupString(1961118468)
+        Me.toolStripMenuItemXLS.Image = Resources2.GetBitmap40()
+        Me.toolStripMenuItemXLS.Name = ResourceStrings.LookupString(1961116151)
+        Me.toolStripMenuItemXLS.Size = New System.Drawing.Size(356, 22)
+        Me.toolStripMenuItemXLS.Text = ResourceStrings.LookupString(1961118392)
         Me.RecentSeparator.Name = ResourceStrings.LookupString(1961116112)
         Me.RecentSeparator.Size = New System.Drawing.Size(353, 6)
         Me.GetMenuItemThree.Name = ResourceStrings.LookupString(1961116093)
@@ -1277,34 +1277,34 @@ Partial Public Class FrmMain
         Me.GetTemplateMenuItem.Text = ResourceStrings.LookupString(1961115962)
         Me.ToolsSeparator.Name = ResourceStrings.LookupString(1961115946)
         Me.ToolsSeparator.Size = New System.Drawing.Size(163, 6)
-        Me.ImportMenuItem.Image = Resources2.GetBitmap06()
-        Me.ImportMenuItem.Name = ResourceStrings.LookupString(1961115925)
-        Me.ImportMenuItem.Size = New System.Drawing.Size(166, 22)
-        Me.ImportMenuItem.Text = ResourceStrings.LookupString(1961115895)
-        Me.EditMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExitMenuItem, Me.ClipboardSeparator, Me.EditItemTwo, Me.EditItemThree})
+        Me.toolStripMenuItemButtonQuit.Image = Resources2.GetBitmap06()
+        Me.toolStripMenuItemButtonQuit.Name = ResourceStrings.LookupString(1961115925)
+        Me.toolStripMenuItemButtonQuit.Size = New System.Drawing.Size(166, 22)
+        Me.toolStripMenuItemButtonQuit.Text = ResourceStrings.LookupString(1961115895)
+        Me.EditMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.toolStripMenuItemGenerateTable, Me.ClipboardSeparator, Me.undoToolStripMenuItem, Me.redoToolStripMenuItem})
         Me.EditMenuItem.Name = ResourceStrings.LookupString(1961115877)
         Me.EditMenuItem.Size = New System.Drawing.Size(85, 16)
         Me.EditMenuItem.Text = ResourceStrings.LookupString(1961115847)
-        Me.ExitMenuItem.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961115830)), System.Drawing.Image)
-        Me.ExitMenuItem.Name = ResourceStrings.LookupString(1961115773)
-        Me.ExitMenuItem.Size = New System.Drawing.Size(200, 22)
-        Me.ExitMenuItem.Text = ResourceStrings.LookupString(1961118915)
+        Me.toolStripMenuItemGenerateTable.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961115830)), System.Drawing.Image)
+        Me.toolStripMenuItemGenerateTable.Name = ResourceStrings.LookupString(1961115773)
+        Me.toolStripMenuItemGenerateTable.Size = New System.Drawing.Size(200, 22)
+        Me.toolStripMenuItemGenerateTable.Text = ResourceStrings.LookupString(1961118915)
         Me.ClipboardSeparator.Name = ResourceStrings.LookupString(1961115722)
         Me.ClipboardSeparator.Size = New System.Drawing.Size(197, 6)
-        Me.EditItemTwo.Enabled = False
-        Me.EditItemTwo.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961115700)), System.Drawing.Image)
-        Me.EditItemTwo.Name = ResourceStrings.LookupString(1961115670)
-        Me.EditItemTwo.Size = New System.Drawing.Size(200, 22)
-        Me.EditItemTwo.Text = ResourceStrings.LookupString(1961116658)
-        Me.EditItemThree.Enabled = False
-        Me.EditItemThree.Image = Resources2.GetBitmap29()
-        Me.EditItemThree.Name = ResourceStrings.LookupString(1961116634)
-        Me.EditItemThree.Size = New System.Drawing.Size(200, 22)
-        Me.EditItemThree.Text = ResourceStrings.LookupString(1961116614)
-        Me.UndoMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetMenuItemOne, Me.GetSeparatorNine, Me.GetMenuItemTwo, Me.GetSeparatorEleven, Me.GetMenuItemEight, Me.GetSeparatorFive2, Me.GetHelpItemFirst})
-        Me.UndoMenuItem.Name = ResourceStrings.LookupString(1961116580)
-        Me.UndoMenuItem.Size = New System.Drawing.Size(49, 16)
-        Me.UndoMenuItem.Text = ResourceStrings.LookupString(1961116547)
+        Me.undoToolStripMenuItem.Enabled = False
+        Me.undoToolStripMenuItem.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961115700)), System.Drawing.Image)
+        Me.undoToolStripMenuItem.Name = ResourceStrings.LookupString(1961115670)
+        Me.undoToolStripMenuItem.Size = New System.Drawing.Size(200, 22)
+        Me.undoToolStripMenuItem.Text = ResourceStrings.LookupString(1961116658)
+        Me.redoToolStripMenuItem.Enabled = False
+        Me.redoToolStripMenuItem.Image = Resources2.GetBitmap29()
+        Me.redoToolStripMenuItem.Name = ResourceStrings.LookupString(1961116634)
+        Me.redoToolStripMenuItem.Size = New System.Drawing.Size(200, 22)
+        Me.redoToolStripMenuItem.Text = ResourceStrings.LookupString(1961116614)
+        Me.hilfeToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetMenuItemOne, Me.GetSeparatorNine, Me.GetMenuItemTwo, Me.GetSeparatorEleven, Me.GetMenuItemEight, Me.GetSeparatorFive2, Me.GetHelpItemFirst})
+        Me.hilfeToolStripMenuItem.Name = ResourceStrings.LookupString(1961116580)
+        Me.hilfeToolStripMenuItem.Size = New System.Drawing.Size(49, 16)
+        Me.hilfeToolStripMenuItem.Text = ResourceStrings.LookupString(1961116547)
         Me.GetMenuItemOne.Image = Resources2.GetBitmap23()
         Me.GetMenuItemOne.Name = ResourceStrings.LookupString(1961116543)
         Me.GetMenuItemOne.Size = New System.Drawing.Size(244, 22)
@@ -1555,9 +1555,7 @@ Partial Public Class FrmMain
     Friend WithEvents OpenButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolSeparatorOne As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SaveButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents DeleteButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents GetSeparatorAfterHelp As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents GetRecentSlotOne As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetHelpItemSecond As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetHelpItemThird As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetSeparatorBelowHelp As System.Windows.Forms.ToolStripSeparator
@@ -1567,11 +1565,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Run and Stop start disabled and must be enabled by code.
     ''' </summary>
-    Friend WithEvents RunButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents StopButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolSeparatorThree As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ExitButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GetRecentDropButton As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents GetSeparatorThree As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents StatusBar As System.Windows.Forms.StatusStrip
     Friend WithEvents StatusTextLabel As System.Windows.Forms.ToolStripStatusLabel
@@ -1587,29 +1581,18 @@ Partial Public Class FrmMain
     Friend WithEvents GetStatusLabelSeven As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents MainMenuBar As System.Windows.Forms.MenuStrip
     Friend WithEvents FileMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OpenMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FileSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SaveMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents DeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RefreshMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ViewSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents RecentMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExportMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AboutMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RecentSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents GetMenuItemThree As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RecentMenuItemLast As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetSeparatorSix2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents GetTemplateMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolsSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ImportMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripMenuItemGenerateTable As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClipboardSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents EditItemTwo As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents EditItemThree As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UndoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMenuItemOne As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetSeparatorNine As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents GetMenuItemTwo As System.Windows.Forms.ToolStripMenuItem

@@ -61,8 +61,8 @@ Partial Public Class FrmMain
     Private Sub RebuildRecentMenu()
         Dim index As Integer = 0
         GetMenuItemOne.DropDownItems.Clear()
-        GetRecentDropButton.DropDownItems.Clear()
-        GetRecentDropButton.DropDownDirection = ToolStripDropDownDirection.BelowLeft
+        toolStripButtonHelp.DropDownItems.Clear()
+        toolStripButtonHelp.DropDownDirection = ToolStripDropDownDirection.BelowLeft
         If File.Exists(Application.StartupPath & ResourceStrings.LookupString(1961116857)) Then
             Try
                 Dim parts As String()
@@ -74,11 +74,11 @@ Partial Public Class FrmMain
                     ' A line is skipped unless it splits into exactly two parts and the named file
                     ' exists. A line containing the separator twice is therefore dropped.
                     If parts.Count() = 2 AndAlso File.Exists(Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))) Then
-                        GetRecentDropButton.DropDownItems.Add(Trim(parts(0)))
+                        toolStripButtonHelp.DropDownItems.Add(Trim(parts(0)))
                         ' Both lists were cleared above and index counts only accepted lines, so
                         ' DropDownItems(index) is the item just added.
-                        GetRecentDropButton.DropDownItems(index).Tag = Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))
-                        AddHandler GetRecentDropButton.DropDownItems(index).Click, AddressOf OpenHelpFile
+                        toolStripButtonHelp.DropDownItems(index).Tag = Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))
+                        AddHandler toolStripButtonHelp.DropDownItems(index).Click, AddressOf OpenHelpFile
                         GetMenuItemOne.DropDownItems.Add(Trim(parts(0)))
                         GetMenuItemOne.DropDownItems(index).Tag = Application.StartupPath & ResourceStrings.LookupString(1961116847) & Trim(parts(1))
                         AddHandler GetMenuItemOne.DropDownItems(index).Click, AddressOf OpenHelpFile
@@ -89,17 +89,17 @@ Partial Public Class FrmMain
             Catch ex As Exception
                 ' On any read error both menus are disabled, even if some items were already
                 ' added.
-                GetRecentDropButton.Enabled = False
+                toolStripButtonHelp.Enabled = False
                 GetMenuItemOne.Enabled = False
                 Return
             End Try
         End If
         ' Zero covers a missing list file, an empty one, or one with no usable line.
         If index = 0 Then
-            GetRecentDropButton.Enabled = False
+            toolStripButtonHelp.Enabled = False
             GetMenuItemOne.Enabled = False
         Else
-            GetRecentDropButton.Enabled = True
+            toolStripButtonHelp.Enabled = True
             GetMenuItemOne.Enabled = True
         End If
     End Sub
@@ -172,8 +172,8 @@ Partial Public Class FrmMain
         RebuildRecentMenu()
         RebuildTemplateMenu()
 
-        GetRecentDropButton.DropDownDirection = ToolStripDropDownDirection.BelowLeft
-        GetRecentSlotOne.DropDownDirection = ToolStripDropDownDirection.BelowRight
+        toolStripButtonHelp.DropDownDirection = ToolStripDropDownDirection.BelowLeft
+        toolStripMenuItemExport.DropDownDirection = ToolStripDropDownDirection.BelowRight
 
         GridStyler.bo(ScrollGrid, True)
         AddHandler ScrollGrid.CellPainting, AddressOf DataGridViewResultCellPainting

@@ -520,7 +520,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Starts a calculation only while AppData.IsBusy is False.
     ''' </summary>
-    Private Sub RefreshIfEnabled(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitButton.Click, ExitMenuItem.Click, WarningLinkLabel.Click
+    Private Sub OnGenerateTableClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButtonGenerateTable.Click, toolStripMenuItemGenerateTable.Click, WarningLinkLabel.Click
 
         If AppData.IsBusy Then Exit Sub
 
@@ -582,15 +582,15 @@ Partial Public Class FrmMain
                 AppData.IsResultUpToDate = True
                 WarningLinkLabel().Text = ResourceStrings.LookupString(1961121161)
                 WarningLinkLabel().ForeColor = Color.Black
-                GetRecentSlotOne().Enabled = True
-                RecentMenuItem().Enabled = True
+                toolStripMenuItemExport().Enabled = True
+                toolStripComboBoxExport().Enabled = True
             Else
                 AppData.IsResultUpToDate = False
 
                 WarningLinkLabel().Text = ResourceStrings.LookupString(1961118144)
                 WarningLinkLabel().ForeColor = Color.DarkRed
-                GetRecentSlotOne().Enabled = False
-                RecentMenuItem().Enabled = False
+                toolStripMenuItemExport().Enabled = False
+                toolStripComboBoxExport().Enabled = False
             End If
         End If
 
@@ -655,8 +655,8 @@ Partial Public Class FrmMain
         WarningLinkLabel().ForeColor = Color.DarkRed
         WarningLinkLabel().Text = ResourceStrings.LookupString(1961118144)
 
-        GetRecentSlotOne().Enabled = False
-        RecentMenuItem().Enabled = False
+        toolStripMenuItemExport().Enabled = False
+        toolStripComboBoxExport().Enabled = False
 
         StatusTextLabel().Text = ResourceStrings.LookupString(1961118765)
         GetStatusLabelOne().Text = ResourceStrings.LookupString(1961129204)
@@ -683,7 +683,7 @@ Partial Public Class FrmMain
     ''' ValueIndex is -1 when no page is current, on the last rule grid row, or when the page has no
     ''' cells. Otherwise it is the row index, and the tree node is shown.
     ''' </summary>
-    Private Sub OnRuleLineCellEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GetRuleGrid.CellEnter
+    Private Sub OnValueCellEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GetRuleGrid.CellEnter
 
         If AppData.CurrentIndex = -1 Then
             AppData.ValueIndex = -1
@@ -710,7 +710,7 @@ Partial Public Class FrmMain
     ''' Skipped while IsBusy or IsResetting, so that the grid clears in resetAll do not index into the
     ''' already emptied Pages.
     ''' </summary>
-    Private Sub OnRuleCellSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewAttributes.RowEnter
+    Private Sub OnAttributeRowEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewAttributes.RowEnter
 
         If AppData.IsBusy Or AppData.IsResetting Then Exit Sub
 
@@ -745,7 +745,7 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' CurrentIndex and ValueIndex must be valid node indices. OnRuleLineCellEnter calls this only
+    ''' CurrentIndex and ValueIndex must be valid node indices. OnValueCellEnter calls this only
     ''' after it sets ValueIndex to a row of a page that has cells.
     ''' </summary>
     Private Sub EnsureLineNodesVisible()
@@ -767,7 +767,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Grid rows map one-to-one onto ClassRules, so the row index is used as the rule index.
     ''' </summary>
-    Private Sub OnRuleCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dataGridViewRules.RowEnter
+    Private Sub OnRuleRowEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dataGridViewRules.RowEnter
 
         If AppData.IsBusy Or _suppressSelectionEvents Or AppData.IsResetting Then Exit Sub
 

@@ -19,7 +19,7 @@ Partial Public Class FrmMain
             ActionStatusLabel().Text = ResourceStrings.LookupString(1961122650)
 
             'lock everything
-            ExitButton().Enabled = False
+            toolStripButtonGenerateTable().Enabled = False
             FirstButton().Enabled = False
             SecondButton().Enabled = False
 
@@ -56,7 +56,7 @@ Partial Public Class FrmMain
                             'lock everything
                             SecondButton().Enabled = False
                             FirstButton().Enabled = False
-                            ExitButton().Enabled = False
+                            toolStripButtonGenerateTable().Enabled = False
 
                             e.Cancel = True
                             Exit Sub
@@ -146,7 +146,7 @@ Partial Public Class FrmMain
         Return intTotalNumberOfExpectedResults
     End Function
 
-    Private Sub AddRuleClick2(sender As Object, e As EventArgs) Handles FirstButton.Click
+    Private Sub NewRuleClick(sender As Object, e As EventArgs) Handles FirstButton.Click
 
         If AppData.IsBusy Then
             Exit Sub

@@ -53,7 +53,7 @@ Public Class FileTests
                                    DialogWatcher.TypesFileName(IO.Path.Combine(gone, "login.one"))(dialog)
                                    If dialog.Controls.OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown) AndAlso IO.Directory.Exists(gone) Then IO.Directory.Delete(gone)
                                End Sub
-            Main.DeleteButton.PerformClick()
+            Main.toolStripButtonSaveAs.PerformClick()
             CollectionAssert.Contains(watcher.Captions, "Kan bestand niet opslaan!")
             watcher.OnDialog = DialogWatcher.TypesFileName(target)
             Main.SaveButton.PerformClick()
@@ -84,7 +84,7 @@ Public Class FileTests
     Public Sub SaveAsAsksForTheName()
         Dim target = IO.Path.Combine(_folder, "copy.one")
         Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(target)}
-            Main.DeleteButton.PerformClick()
+            Main.toolStripButtonSaveAs.PerformClick()
             CollectionAssert.Contains(watcher.Captions, "Regelbestand opslaan")
         End Using
         Assert.IsTrue(IO.File.Exists(target))
@@ -110,7 +110,7 @@ Public Class FileTests
             Main.NewButton.PerformClick()
             Assert.AreEqual(1, AppData.Pages.Count)
             watcher.Answer = DialogResult.Yes
-            Main.OpenMenuItem.PerformClick()
+            Main.toolStripMenuItemNewProject.PerformClick()
             CollectionAssert.AreEqual({"NIEUW", "NIEUW"}, watcher.Captions)
         End Using
         Assert.AreEqual(0, AppData.Pages.Count)

@@ -10,15 +10,15 @@ Public Class UndoTests
         AddAttributeWithValues()
         AddAttributeWithValues()
         TypeInCell(Main.DataGridViewAttributes, 0, 1, "PIN")
-        Main.RunButton.PerformClick()
+        Main.toolStripButtonUndo.PerformClick()
         Assert.AreNotEqual("PIN", AppData.Pages(1).GetName())
-        Main.RunButton.PerformClick()
+        Main.toolStripButtonUndo.PerformClick()
         Assert.AreEqual(1, AttributeNodes.Count)
         Assert.AreEqual(1, Main.DataGridViewAttributes.Rows.Count)
-        Main.StopButton.PerformClick()
-        Main.StopButton.PerformClick()
+        Main.toolStripButtonRedo.PerformClick()
+        Main.toolStripButtonRedo.PerformClick()
         Assert.AreEqual("PIN", AttributeNodes(1).Text)
-        Assert.IsFalse(Main.StopButton.Enabled)
+        Assert.IsFalse(Main.toolStripButtonRedo.Enabled)
     End Sub
 
     <Test>
@@ -27,9 +27,9 @@ Public Class UndoTests
         Main.GetRuleGrid.CurrentCell = Main.GetRuleGrid(0, 0)
         Main.RuleGridButton.PerformClick()
         Assert.AreEqual(1, AttributeNodes(0).Nodes.Count)
-        Main.EditItemTwo.PerformClick()
+        Main.undoToolStripMenuItem.PerformClick()
         Assert.AreEqual(2, AttributeNodes(0).Nodes.Count)
-        Main.EditItemTwo.PerformClick()
+        Main.undoToolStripMenuItem.PerformClick()
         Assert.AreEqual("low", AttributeNodes(0).Nodes(0).Text)
         Assert.AreEqual(1, AppData.Pages(0).GetValueCount())
         Assert.AreEqual(2, Main.GetRuleGrid.Rows.Count)
@@ -40,13 +40,13 @@ Public Class UndoTests
         AddAttributeWithValues("low")
         Main.RulesTabs.SelectTab(2)
         Main.FirstButton.PerformClick()
-        Main.RunButton.PerformClick()
+        Main.toolStripButtonUndo.PerformClick()
         Assert.AreEqual(0, AppData.ClassRules.Count)
         Assert.AreEqual(0, Main.dataGridViewRules.Rows.Count)
-        Assert.IsTrue(Main.StopButton.Enabled)
+        Assert.IsTrue(Main.toolStripButtonRedo.Enabled)
         Main.FirstButton.PerformClick()
-        Assert.IsFalse(Main.StopButton.Enabled)
-        Assert.IsFalse(Main.EditItemThree.Enabled)
+        Assert.IsFalse(Main.toolStripButtonRedo.Enabled)
+        Assert.IsFalse(Main.redoToolStripMenuItem.Enabled)
     End Sub
 
     <Test>
@@ -56,10 +56,10 @@ Public Class UndoTests
         Main.FirstButton.PerformClick()
         Main.FourthButton.PerformClick()
         Assert.AreEqual(2, AppData.ClassRules(0).GetNumberOfRuleLines())
-        Main.RunButton.PerformClick()
+        Main.toolStripButtonUndo.PerformClick()
         Assert.AreEqual(1, AppData.ClassRules(0).GetNumberOfRuleLines())
         Assert.AreEqual(1, Main.dataGridViewRuleLines.Rows.Count)
-        Main.EditItemThree.PerformClick()
+        Main.redoToolStripMenuItem.PerformClick()
         Assert.AreEqual(2, Main.GetNodeTree.Nodes(0).Nodes(1).Nodes(0).Nodes.Count)
     End Sub
 
@@ -68,9 +68,9 @@ Public Class UndoTests
         Main.GetNoteBox.Text = "Login"
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.GetNoteBox, {New KeyEventArgs(Keys.S)})
         Main.GetNoteBox.Text = "Logins"
-        Main.RunButton.PerformClick()
+        Main.toolStripButtonUndo.PerformClick()
         Assert.AreEqual("Login", Main.GetNoteBox.Text)
-        Main.StopButton.PerformClick()
+        Main.toolStripButtonRedo.PerformClick()
         Assert.AreEqual("Logins", Main.GetNoteBox.Text)
     End Sub
 

@@ -477,7 +477,7 @@ Partial Public Class FrmMain
 
         With y
             AppData.Mode = .GroupIndex
-            AppData.SecondIndex = .LineIndex
+            AppData.SecondIndex = .RuleIndex
             ' Mode, SecondIndex and Limit are taken from the entry before any case runs. The loops
             ' and checks below use these restored values.
             AppData.Limit = .EntryIndex
@@ -502,7 +502,7 @@ Partial Public Class FrmMain
                     RefreshTreeview()
                     RefreshDGVAttributes()
 
-                    AppData.CurrentIndex = .SourceIndex
+                    AppData.CurrentIndex = .AttributeIndex
                     ' CurrentIndex -1 means no property was selected, so the grid selection is
                     ' left untouched.
                     If AppData.CurrentIndex <> -1 Then
@@ -517,11 +517,11 @@ Partial Public Class FrmMain
                         ShowValues()
                         ' A rule-grid row is selected only if the property has lines and a row
                         ' index was stored.
-                        If AppData.Pages(.SourceIndex).GetValueCount() > 0 And .ClassIndex > -1 Then
-                            Me.GetRuleGrid.CurrentCell = Me.GetRuleGrid.Item(0, .ClassIndex)
-                            Me.GetRuleGrid.Rows(.ClassIndex).Selected = True
+                        If AppData.Pages(.AttributeIndex).GetValueCount() > 0 And .ValueIndex > -1 Then
+                            Me.GetRuleGrid.CurrentCell = Me.GetRuleGrid.Item(0, .ValueIndex)
+                            Me.GetRuleGrid.Rows(.ValueIndex).Selected = True
                         End If
-                        AppData.ValueIndex = .ClassIndex
+                        AppData.ValueIndex = .ValueIndex
                         _suppressSelectionEvents = False
                     End If
                     'Rules
@@ -538,11 +538,11 @@ Partial Public Class FrmMain
                     ' page ends up with no lines.
                     s_array = New AppData.NameValue(.Entries.Count - 1) {}
                     .Entries.CopyTo(s_array)
-                    AppData.Pages(.SourceIndex).SetValues(s_array)
+                    AppData.Pages(.AttributeIndex).SetValues(s_array)
 
                     RefreshTreeview()
 
-                    AppData.CurrentIndex = .SourceIndex
+                    AppData.CurrentIndex = .AttributeIndex
                     If AppData.CurrentIndex <> -1 Then
                         _suppressSelectionEvents = True
                         Me.RulesTabs.SelectTab(1)
@@ -552,12 +552,12 @@ Partial Public Class FrmMain
                         'Show the values
                         ShowValues()
 
-                        If .ClassIndex <> -1 Then
-                            Me.GetRuleGrid.CurrentCell = Me.GetRuleGrid.Item(0, .ClassIndex)
-                            Me.GetRuleGrid.Rows(.ClassIndex).Selected = True
+                        If .ValueIndex <> -1 Then
+                            Me.GetRuleGrid.CurrentCell = Me.GetRuleGrid.Item(0, .ValueIndex)
+                            Me.GetRuleGrid.Rows(.ValueIndex).Selected = True
                         End If
 
-                        AppData.ValueIndex = .ClassIndex
+                        AppData.ValueIndex = .ValueIndex
 
                         _suppressSelectionEvents = False
                     End If
@@ -575,18 +575,18 @@ Partial Public Class FrmMain
                     RefreshTreeview()
                     RefreshDGVRules(False)
 
-                    AppData.SecondIndex = .LineIndex
+                    AppData.SecondIndex = .RuleIndex
                     If AppData.SecondIndex <> -1 Then
                         _suppressSelectionEvents = True
                         Me.RulesTabs.SelectTab(2)
                         Me.dataGridViewRules.CurrentCell = Me.dataGridViewRules.Item(0, AppData.SecondIndex)
                         Me.dataGridViewRules.Rows(AppData.SecondIndex).Selected = True
                         ShowRuleLinesAndCheckRules(AppData.SecondIndex)
-                        If .RuleIndex <> -1 Then
-                            Me.dataGridViewRuleLines.CurrentCell = Me.dataGridViewRuleLines.Item(0, .RuleIndex)
-                            Me.dataGridViewRuleLines.Rows(.RuleIndex).Selected = True
+                        If .RuleLineIndex <> -1 Then
+                            Me.dataGridViewRuleLines.CurrentCell = Me.dataGridViewRuleLines.Item(0, .RuleLineIndex)
+                            Me.dataGridViewRuleLines.Rows(.RuleLineIndex).Selected = True
                         End If
-                        AppData.RuleLineIndex = .RuleIndex
+                        AppData.RuleLineIndex = .RuleLineIndex
                         _suppressSelectionEvents = False
                     Else
                         ' With no rule selected, the rule-lines grid is emptied so it does not
@@ -595,26 +595,26 @@ Partial Public Class FrmMain
                     End If
 
                 Case AppData.SourceKind.transformation
-                    ' With no stored lines, the upper bound -1 gives an empty array. LineIndex
+                    ' With no stored lines, the upper bound -1 gives an empty array. RuleIndex
                     ' must name an existing rule here, because it is used as an index before the
                     ' -1 check below.
                     v_array = New ClassRuleLines(.ClassRuleLines.Count - 1) {}
                     .ClassRuleLines.CopyTo(v_array)
-                    AppData.ClassRules(.LineIndex).SetRuleLines(v_array)
+                    AppData.ClassRules(.RuleIndex).SetRuleLines(v_array)
 
                     RefreshTreeview()
-                    AppData.SecondIndex = .LineIndex
+                    AppData.SecondIndex = .RuleIndex
                     If AppData.SecondIndex <> -1 Then
                         _suppressSelectionEvents = True
                         Me.RulesTabs.SelectTab(2)
                         Me.dataGridViewRules.CurrentCell = Me.dataGridViewRules.Item(0, AppData.SecondIndex)
                         Me.dataGridViewRules.Rows(AppData.SecondIndex).Selected = True
                         ShowRuleLinesAndCheckRules(AppData.SecondIndex)
-                        If .RuleIndex <> -1 Then
-                            Me.dataGridViewRuleLines.CurrentCell = Me.dataGridViewRuleLines.Item(0, .RuleIndex)
-                            Me.dataGridViewRuleLines.Rows(.RuleIndex).Selected = True
+                        If .RuleLineIndex <> -1 Then
+                            Me.dataGridViewRuleLines.CurrentCell = Me.dataGridViewRuleLines.Item(0, .RuleLineIndex)
+                            Me.dataGridViewRuleLines.Rows(.RuleLineIndex).Selected = True
                         End If
-                        AppData.RuleLineIndex = .RuleIndex
+                        AppData.RuleLineIndex = .RuleLineIndex
                         _suppressSelectionEvents = False
                     Else
                         Me.dataGridViewRuleLines.Rows.Clear()

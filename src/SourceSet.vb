@@ -12,10 +12,10 @@ Public NotInheritable Class SourceSet
     Public Options As ExportOptions
     Public SelectedIndex As Integer = -1
     Public ParentIndex As Integer = -1
-    Public SourceIndex As Integer = -1
-    Public ClassIndex As Integer = -1
-    Public LineIndex As Integer = -1
+    Public AttributeIndex As Integer = -1
+    Public ValueIndex As Integer = -1
     Public RuleIndex As Integer = -1
+    Public RuleLineIndex As Integer = -1
     Public GroupIndex As Integer = -1
     Public EntryIndex As Integer = -1
 
@@ -25,12 +25,11 @@ Public NotInheritable Class SourceSet
     ''' </summary>
     Public Sub New(ByVal action As SourceKind, Optional pRepSecIdx As String = "")
 
-        ' The fields map as follows: ClassIndex takes ValueIndex, LineIndex takes SecondIndex,
-        ' RuleIndex takes RuleLineIndex, GroupIndex takes Mode and EntryIndex takes Limit.
-        SourceIndex = CurrentIndex
-        ClassIndex = ValueIndex
-        LineIndex = SecondIndex
-        RuleIndex = RuleLineIndex
+        ' GroupIndex takes Mode and EntryIndex takes Limit.
+        AttributeIndex = CurrentIndex
+        ValueIndex = AppData.ValueIndex
+        RuleIndex = SecondIndex
+        RuleLineIndex = AppData.RuleLineIndex
         GroupIndex = Mode
         EntryIndex = Limit
         Source = action

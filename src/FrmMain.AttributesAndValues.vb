@@ -85,7 +85,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub AddAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterButton.Click
+    Private Sub AddAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButtonAddAttribute.Click
         Dim iAttribute As Integer
 
 
@@ -177,7 +177,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub RemoveAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles AttributeButtonTwo.Click
+    Private Sub RemoveAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButtonDelAttribute.Click
 
         If AppData.IsBusy Then
             Exit Sub
@@ -510,7 +510,7 @@ Partial Public Class FrmMain
         Return True
     End Function
 
-    Private Sub RemoveValueClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RuleGridButton.Click
+    Private Sub RemoveValueClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButtonDelValue.Click
 
         ' Remove Value from Attribute
 

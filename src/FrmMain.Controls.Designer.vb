@@ -3,7 +3,7 @@ Partial Public Class FrmMain
 
     Private WithEvents dataGridViewValues As DataGridView
     Private WithEvents toolStrip5 As ToolStrip
-    Private WithEvents toolStripButtonDelValue As ToolStripButton
+    Friend WithEvents toolStripButtonDelValue As ToolStripButton
     Friend WithEvents toolStripLabel1 As ToolStripLabel
     Private WithEvents treeViewClasses As TreeView
     Public WithEvents dataGridViewRuleLines As DataGridView

@@ -52,8 +52,8 @@ Partial Public Class FrmMain
         Me.AttributesToolStrip = New System.Windows.Forms.ToolStrip()
         Me.GetLabelThree = New System.Windows.Forms.ToolStripLabel()
         Me.AttributesSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.FilterButton = New System.Windows.Forms.ToolStripButton()
-        Me.AttributeButtonTwo = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonAddAttribute = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonDelAttribute = New System.Windows.Forms.ToolStripButton()
         Me.GetLabelOne = New System.Windows.Forms.ToolStripLabel()
         Me.GetLabelSeven = New System.Windows.Forms.ToolStripLabel()
         Me.GetRuleGrid = New System.Windows.Forms.DataGridView()
@@ -62,12 +62,12 @@ Partial Public Class FrmMain
         Me.RuleGridToolStrip = New System.Windows.Forms.ToolStrip()
         Me.GetLabelFour = New System.Windows.Forms.ToolStripLabel()
         Me.GetSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
-        Me.RuleGridButton = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonDelValue = New System.Windows.Forms.ToolStripButton()
         Me.GetToolbarLabelOne = New System.Windows.Forms.ToolStripLabel()
         Me.GetLabelTwo = New System.Windows.Forms.ToolStripLabel()
         Me.GetLabelEight = New System.Windows.Forms.ToolStripLabel()
-        Me.RuleGridRightButton = New System.Windows.Forms.ToolStripButton()
-        Me.GetButtonTwo = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonPasteValues = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButtonCopyValues = New System.Windows.Forms.ToolStripButton()
         Me.RulesTab = New System.Windows.Forms.TabPage()
         Me.DetailSplitter = New System.Windows.Forms.SplitContainer()
         Me.dataGridViewRules = New System.Windows.Forms.DataGridView()
@@ -418,7 +418,7 @@ Partial Public Class FrmMain
         Me.AttributesToolStrip.BackColor = System.Drawing.Color.WhiteSmoke
         Me.AttributesToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.AttributesToolStrip.ImageScalingSize = New System.Drawing.Size(20, 20)
-        Me.AttributesToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetLabelThree, Me.AttributesSeparator, Me.FilterButton, Me.AttributeButtonTwo, Me.GetLabelOne, Me.GetLabelSeven})
+        Me.AttributesToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetLabelThree, Me.AttributesSeparator, Me.toolStripButtonAddAttribute, Me.toolStripButtonDelAttribute, Me.GetLabelOne, Me.GetLabelSeven})
         Me.AttributesToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.AttributesToolStrip.Name = ResourceStrings.LookupString(1961130048)
         Me.AttributesToolStrip.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
@@ -434,18 +434,18 @@ Partial Public Class FrmMain
         Me.GetLabelThree.Text = ResourceStrings.LookupString(1961129998)
         Me.AttributesSeparator.Name = ResourceStrings.LookupString(1961131006)
         Me.AttributesSeparator.Size = New System.Drawing.Size(6, 27)
-        Me.FilterButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.FilterButton.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961130968)), System.Drawing.Image)
-        Me.FilterButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.FilterButton.Name = ResourceStrings.LookupString(1961130928)
-        Me.FilterButton.Size = New System.Drawing.Size(24, 24)
-        Me.FilterButton.Text = ResourceStrings.LookupString(1961130898)
-        Me.AttributeButtonTwo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.AttributeButtonTwo.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961130876)), System.Drawing.Image)
-        Me.AttributeButtonTwo.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.AttributeButtonTwo.Name = ResourceStrings.LookupString(1961130836)
-        Me.AttributeButtonTwo.Size = New System.Drawing.Size(24, 24)
-        Me.AttributeButtonTwo.Text = ResourceStrings.LookupString(1961130806)
+        Me.toolStripButtonAddAttribute.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.toolStripButtonAddAttribute.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961130968)), System.Drawing.Image)
+        Me.toolStripButtonAddAttribute.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonAddAttribute.Name = ResourceStrings.LookupString(1961130928)
+        Me.toolStripButtonAddAttribute.Size = New System.Drawing.Size(24, 24)
+        Me.toolStripButtonAddAttribute.Text = ResourceStrings.LookupString(1961130898)
+        Me.toolStripButtonDelAttribute.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.toolStripButtonDelAttribute.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961130876)), System.Drawing.Image)
+        Me.toolStripButtonDelAttribute.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonDelAttribute.Name = ResourceStrings.LookupString(1961130836)
+        Me.toolStripButtonDelAttribute.Size = New System.Drawing.Size(24, 24)
+        Me.toolStripButtonDelAttribute.Text = ResourceStrings.LookupString(1961130806)
         Me.GetLabelOne.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
         Me.GetLabelOne.BackColor = System.Drawing.Color.Red
         Me.GetLabelOne.ForeColor = System.Drawing.Color.White
@@ -522,7 +522,7 @@ Partial Public Class FrmMain
         Me.RuleGridToolStrip.BackColor = System.Drawing.Color.WhiteSmoke
         Me.RuleGridToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.RuleGridToolStrip.ImageScalingSize = New System.Drawing.Size(20, 20)
-        Me.RuleGridToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetLabelFour, Me.GetSeparatorTwo, Me.RuleGridButton, Me.GetToolbarLabelOne, Me.GetLabelTwo, Me.GetLabelEight, Me.RuleGridRightButton, Me.GetButtonTwo})
+        Me.RuleGridToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetLabelFour, Me.GetSeparatorTwo, Me.toolStripButtonDelValue, Me.GetToolbarLabelOne, Me.GetLabelTwo, Me.GetLabelEight, Me.toolStripButtonPasteValues, Me.toolStripButtonCopyValues})
         Me.RuleGridToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.RuleGridToolStrip.Name = ResourceStrings.LookupString(1961130605)
         Me.RuleGridToolStrip.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
@@ -538,12 +538,12 @@ Partial Public Class FrmMain
         Me.GetLabelFour.Text = ResourceStrings.LookupString(1961130562)
         Me.GetSeparatorTwo.Name = ResourceStrings.LookupString(1961130558)
         Me.GetSeparatorTwo.Size = New System.Drawing.Size(6, 27)
-        Me.RuleGridButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.RuleGridButton.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961130520)), System.Drawing.Image)
-        Me.RuleGridButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RuleGridButton.Name = ResourceStrings.LookupString(1961131516)
-        Me.RuleGridButton.Size = New System.Drawing.Size(24, 24)
-        Me.RuleGridButton.Text = ResourceStrings.LookupString(1961131482)
+        Me.toolStripButtonDelValue.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.toolStripButtonDelValue.Image = CType(resources.GetObject(ResourceStrings.LookupString(1961130520)), System.Drawing.Image)
+        Me.toolStripButtonDelValue.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonDelValue.Name = ResourceStrings.LookupString(1961131516)
+        Me.toolStripButtonDelValue.Size = New System.Drawing.Size(24, 24)
+        Me.toolStripButtonDelValue.Text = ResourceStrings.LookupString(1961131482)
         Me.GetToolbarLabelOne.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
         Me.GetToolbarLabelOne.Font = New System.Drawing.Font(ResourceStrings.LookupString(1961125192), 9.0!, System.Drawing.FontStyle.Bold)
         Me.GetToolbarLabelOne.ForeColor = System.Drawing.Color.CornflowerBlue
@@ -560,22 +560,22 @@ Partial Public Class FrmMain
         Me.GetLabelEight.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.GetLabelEight.Size = New System.Drawing.Size(0, 24)
         Me.GetLabelEight.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.RuleGridRightButton.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
-        Me.RuleGridRightButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.RuleGridRightButton.Image = Resources2.GetBitmap05()
-        Me.RuleGridRightButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RuleGridRightButton.Name = ResourceStrings.LookupString(1961131390)
-        Me.RuleGridRightButton.Size = New System.Drawing.Size(24, 24)
-        Me.RuleGridRightButton.Text = ResourceStrings.LookupString(1961131345)
-        Me.RuleGridRightButton.ToolTipText = ResourceStrings.LookupString(1961131342)
-        Me.GetButtonTwo.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
-        Me.GetButtonTwo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.GetButtonTwo.Image = Resources2.GetBitmap09()
-        Me.GetButtonTwo.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.GetButtonTwo.Name = ResourceStrings.LookupString(1961131302)
-        Me.GetButtonTwo.Size = New System.Drawing.Size(24, 24)
-        Me.GetButtonTwo.Text = ResourceStrings.LookupString(1961131270)
-        Me.GetButtonTwo.ToolTipText = ResourceStrings.LookupString(1961131227)
+        Me.toolStripButtonPasteValues.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.toolStripButtonPasteValues.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.toolStripButtonPasteValues.Image = Resources2.GetBitmap05()
+        Me.toolStripButtonPasteValues.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonPasteValues.Name = ResourceStrings.LookupString(1961131390)
+        Me.toolStripButtonPasteValues.Size = New System.Drawing.Size(24, 24)
+        Me.toolStripButtonPasteValues.Text = ResourceStrings.LookupString(1961131345)
+        Me.toolStripButtonPasteValues.ToolTipText = ResourceStrings.LookupString(1961131342)
+        Me.toolStripButtonCopyValues.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.toolStripButtonCopyValues.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.toolStripButtonCopyValues.Image = Resources2.GetBitmap09()
+        Me.toolStripButtonCopyValues.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.toolStripButtonCopyValues.Name = ResourceStrings.LookupString(1961131302)
+        Me.toolStripButtonCopyValues.Size = New System.Drawing.Size(24, 24)
+        Me.toolStripButtonCopyValues.Text = ResourceStrings.LookupString(1961131270)
+        Me.toolStripButtonCopyValues.ToolTipText = ResourceStrings.LookupString(1961131227)
         Me.RulesTab.Controls.Add(Me.DetailSplitter)
         Me.RulesTab.Font = New System.Drawing.Font(ResourceStrings.LookupString(1961125923), 9.0!)
         Me.RulesTab.Location = New System.Drawing.Point(4, 36)
@@ -1449,8 +1449,6 @@ Partial Public Class FrmMain
     Friend WithEvents AttributesToolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents GetLabelThree As System.Windows.Forms.ToolStripLabel
     Friend WithEvents AttributesSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents FilterButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents AttributeButtonTwo As System.Windows.Forms.ToolStripButton
     ''' <summary>
     ''' Zero-width, right-aligned red labels stay invisible until code gives them text.
     ''' </summary>
@@ -1467,12 +1465,9 @@ Partial Public Class FrmMain
     Friend WithEvents RuleGridToolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents GetLabelFour As System.Windows.Forms.ToolStripLabel
     Friend WithEvents GetSeparatorTwo As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents RuleGridButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents GetToolbarLabelOne As System.Windows.Forms.ToolStripLabel
     Friend WithEvents GetLabelTwo As System.Windows.Forms.ToolStripLabel
     Friend WithEvents GetLabelEight As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents RuleGridRightButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GetButtonTwo As System.Windows.Forms.ToolStripButton
     Friend WithEvents RulesTab As System.Windows.Forms.TabPage
     Friend WithEvents DetailSplitter As System.Windows.Forms.SplitContainer
     Friend WithEvents GetTextColumnFive As System.Windows.Forms.DataGridViewTextBoxColumn

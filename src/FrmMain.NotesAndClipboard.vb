@@ -83,7 +83,7 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : COPY "
 
-    Private Sub CopyRuleLinesToClipboard(sender As Object, e As EventArgs) Handles GetButtonTwo.Click
+    Private Sub CopyRuleLinesToClipboard(sender As Object, e As EventArgs) Handles toolStripButtonCopyValues.Click
         Dim txt As String
         Dim t As Integer
 
@@ -108,7 +108,7 @@ Partial Public Class FrmMain
 
 #Region " FIXED MENU : PASTE "
 
-    Private Sub PasteLinesFromClipboard(sender As Object, e As EventArgs) Handles RuleGridRightButton.Click
+    Private Sub PasteLinesFromClipboard(sender As Object, e As EventArgs) Handles toolStripButtonPasteValues.Click
         Dim l As Integer
         Dim clp As String()
         Dim c As Integer

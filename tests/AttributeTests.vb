@@ -39,7 +39,7 @@ Public Class AttributeTests
         TypeInCell(Main.GetRuleGrid, 0, 0, "lowest")
         CollectionAssert.AreEqual({"lowest", "high"}, ValueNodes(0))
         Main.GetRuleGrid.CurrentCell = Main.GetRuleGrid(0, 0)
-        Main.RuleGridButton.PerformClick()
+        Main.toolStripButtonDelValue.PerformClick()
         CollectionAssert.AreEqual({"high"}, ValueNodes(0))
         CollectionAssert.AreEqual({"high"}, ValueRows())
     End Sub
@@ -51,7 +51,7 @@ Public Class AttributeTests
         AddAttributeWithValues("c")
         Dim kept = {AppData.Pages(0).GetName(), AppData.Pages(2).GetName()}
         Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(0, 1)
-        Main.AttributeButtonTwo.PerformClick()
+        Main.toolStripButtonDelAttribute.PerformClick()
         Application.DoEvents()
         CollectionAssert.AreEqual(kept, AppData.Pages.Select(Function(p) p.GetName()))
         CollectionAssert.AreEqual(kept, Main.GetNodeTree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
@@ -117,8 +117,8 @@ Public Class AttributeTests
         Dim listed As New List(Of String)
         Using watcher As New DialogWatcher With {.OnDialog = Sub(d) listed.AddRange(CType(d, frmError).GetListBoxObjects().Items.Cast(Of String)())}
             Main.GetRuleGrid.CurrentCell = Main.GetRuleGrid(0, 1)
-            Main.RuleGridButton.PerformClick()
-            Main.AttributeButtonTwo.PerformClick()
+            Main.toolStripButtonDelValue.PerformClick()
+            Main.toolStripButtonDelAttribute.PerformClick()
         End Using
         Assert.AreEqual(2, listed.Count)
         StringAssert.StartsWith(AppData.ClassRules(0).GetRuleName(), listed(0))
@@ -129,12 +129,12 @@ Public Class AttributeTests
     <Test>
     Public Sub CopiesValuesAndPastesThemIntoAnotherAttribute()
         AddAttributeWithValues("low", "high")
-        Main.GetButtonTwo.PerformClick()
+        Main.toolStripButtonCopyValues.PerformClick()
         AddAttributeWithValues("high")
-        Main.RuleGridRightButton.PerformClick()
+        Main.toolStripButtonPasteValues.PerformClick()
         CollectionAssert.AreEqual({"high", "low"}, ValueNodes(1))
         Clipboard.SetText("a" & vbCrLf & vbCrLf & "a" & vbCrLf & "b")
-        Main.RuleGridRightButton.PerformClick()
+        Main.toolStripButtonPasteValues.PerformClick()
         CollectionAssert.AreEqual({"high", "low", "a", "b"}, ValueRows())
     End Sub
 
@@ -154,7 +154,7 @@ Public Class AttributeTests
     Public Sub TrialModeStopsTheSixthAttribute()
         Using watcher As New DialogWatcher()
             For i As Integer = 1 To 6
-                Main.FilterButton.PerformClick()
+                Main.toolStripButtonAddAttribute.PerformClick()
             Next
             CollectionAssert.AreEqual({ResourceStrings.LookupString(1961122098)}, watcher.Messages)
         End Using

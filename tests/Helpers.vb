@@ -96,7 +96,7 @@ Public MustInherit Class MainFormTest
     ''' </summary>
     Protected Sub AddAttributeWithValues(ParamArray values As String())
         Main.RulesTabs.SelectTab(1)
-        Main.FilterButton.PerformClick()
+        Main.toolStripButtonAddAttribute.PerformClick()
         For Each value As String In values
             TypeInCell(Main.GetRuleGrid, 0, Main.GetRuleGrid.Rows.Count - 1, value)
         Next

@@ -32,7 +32,7 @@ Public Class RuleTests
         Main.RulesTabs.SelectTab(1)
         Using watcher As New DialogWatcher()
             Main.FirstButton.PerformClick()
-            Main.FilterButton.PerformClick()
+            Main.toolStripButtonAddAttribute.PerformClick()
             Main.FirstButton.PerformClick()
             CollectionAssert.AreEqual({ResourceStrings.LookupString(1961122607), ResourceStrings.LookupString(1961122510)}, watcher.Messages)
         End Using

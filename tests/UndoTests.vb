@@ -25,7 +25,7 @@ Public Class UndoTests
     Public Sub UndoesValuesAndTheirRemoval()
         AddAttributeWithValues("low", "high")
         Main.GetRuleGrid.CurrentCell = Main.GetRuleGrid(0, 0)
-        Main.RuleGridButton.PerformClick()
+        Main.toolStripButtonDelValue.PerformClick()
         Assert.AreEqual(1, AttributeNodes(0).Nodes.Count)
         Main.undoToolStripMenuItem.PerformClick()
         Assert.AreEqual(2, AttributeNodes(0).Nodes.Count)

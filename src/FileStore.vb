@@ -55,7 +55,7 @@ Public Module FileStore
     ''' Removes the working files an earlier run left in the temp folder: the untitled projects of
     ''' CreateNewFile and the opened copies of OpenONEFile.
     ''' </summary>
-    Public Sub dl()
+    Public Sub RemoveLeftoverWorkingFiles()
         For Each pattern As String In {"OneNaamloos*", ResourceStrings.LookupString(1961117324) & "*"}
             For Each leftover As String In IO.Directory.GetFiles(IO.Path.GetTempPath(), pattern)
                 Try
@@ -69,7 +69,7 @@ Public Module FileStore
     ''' <summary>
     ''' Gives the program its connection; it stays closed until a working file is opened.
     ''' </summary>
-    Public Sub di()
+    Public Sub CreateConnection()
         AppData.Database = New Data.SQLite.SQLiteConnection()
     End Sub
 
@@ -85,7 +85,7 @@ Public Module FileStore
     ''' <summary>
     ''' Writes the encrypted copy of the working file to target.
     ''' </summary>
-    Public Sub doCrypt(ByVal source As IO.FileInfo, ByVal target As String)
+    Public Sub EncryptFile(ByVal source As IO.FileInfo, ByVal target As String)
         Dim salt(15) As Byte
         Using random As New Security.Cryptography.RNGCryptoServiceProvider()
             random.GetBytes(salt)
@@ -162,7 +162,7 @@ Public Module FileStore
     ''' <summary>
     ''' The rule's action as the rules grid shows it.
     ''' </summary>
-    Public Function GetCategoryName(ByVal index As Integer) As String
+    Public Function GetActionName(ByVal index As Integer) As String
         Select Case AppData.ClassRules(index).GetAction()
             Case 1
                 Return ResourceStrings.LookupString(1961116757)
@@ -177,7 +177,7 @@ Public Module FileStore
     ''' the result column of its value, named as GenerateRuleData names cell columns (key 1961121312
     ''' and the value's place counted over all attributes' values), with 1.
     ''' </summary>
-    Public Function GetRangeName(ByVal index As Integer) As String
+    Public Function GetRuleCondition(ByVal index As Integer) As String
         Dim condition As String = String.Empty
         Dim rule As ClassRules = AppData.ClassRules(index)
         For lineIndex As Integer = 0 To rule.GetNumberOfRuleLines() - 1

@@ -641,7 +641,7 @@ Partial Public Class FrmMain
                 File.Copy(AppData.TempPath, AppData.TempPath & ".delete", True)
                 Dim fi As New FileInfo(AppData.TempPath & ".delete")
                 'ONECrypt
-                FileStore.doCrypt(fi, AppData.ProjectPath)
+                FileStore.EncryptFile(fi, AppData.ProjectPath)
                 File.Delete(AppData.TempPath & ".delete")
             Catch
                 Enabled = True
@@ -698,7 +698,7 @@ Partial Public Class FrmMain
                 'na saven, file weer encrypten, onecrypt!!!
                 File.Copy(AppData.TempPath, AppData.TempPath & ".delete", True)
                 Dim fi As New FileInfo(AppData.TempPath & ".delete")
-                FileStore.doCrypt(fi, dialog.FileName)
+                FileStore.EncryptFile(fi, dialog.FileName)
                 File.Delete(AppData.TempPath & ".delete")
                 ' ProjectPath is set once the file is written, so later saves through SaveCurrentFile
                 ' go straight to this path.

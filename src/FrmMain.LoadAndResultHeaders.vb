@@ -167,15 +167,15 @@ Partial Public Class FrmMain
             Me.Text = ResourceStrings.LookupString(1961116777)
         End If
 
-        FileStore.dl()
-        FileStore.di()
+        FileStore.RemoveLeftoverWorkingFiles()
+        FileStore.CreateConnection()
         RebuildRecentMenu()
         RebuildTemplateMenu()
 
         toolStripButtonHelp.DropDownDirection = ToolStripDropDownDirection.BelowLeft
         toolStripMenuItemExport.DropDownDirection = ToolStripDropDownDirection.BelowRight
 
-        GridStyler.bo(ScrollGrid, True)
+        GridStyler.SetDoubleBuffered(ScrollGrid, True)
         AddHandler ScrollGrid.CellPainting, AddressOf DataGridViewResultCellPainting
 
         'Add the dropdown of the combobox column (Rules)

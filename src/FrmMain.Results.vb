@@ -141,7 +141,7 @@ Partial Public Class FrmMain
 
                     loCategoryList.Add(AppData.ClassRules(idx).GetRuleName())
 
-                    loCategories.Add(FileStore.GetCategoryName(idx))
+                    loCategories.Add(FileStore.GetActionName(idx))
 
                     ' A global flag of 0 is stored as 1 and handled as Local below. Any other flag
                     ' becomes 0, handled as Global.
@@ -151,7 +151,7 @@ Partial Public Class FrmMain
                         _class.Add(0)
                     End If
 
-                    loRanges.Add(FileStore.GetRangeName(idx))
+                    loRanges.Add(FileStore.GetRuleCondition(idx))
                 Next
             End If
 

@@ -7,7 +7,7 @@ Public Module GridStyler
     ''' Switches double buffering of a grid on or off. DoubleBuffered is protected, so it is set
     ''' through reflection.
     ''' </summary>
-    Public Sub bo(ByVal grid As DataGridView, ByVal isOn As Boolean)
+    Public Sub SetDoubleBuffered(ByVal grid As DataGridView, ByVal isOn As Boolean)
         GetType(DataGridView).GetProperty("DoubleBuffered", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(grid, isOn, Nothing)
     End Sub
 

@@ -57,7 +57,7 @@ Public Class frmUpdate
     End Sub
 
     Private Sub frmUpdate_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles Me.Load
-        ReleaseNotesTextBox.Text = SessionState.wm_frmUpdate_GetONEUpdateInformasjon()
+        ReleaseNotesTextBox.Text = UpdateInformation.GetReleaseNotes()
 
     End Sub
 

@@ -148,7 +148,7 @@ Public Class CipherTests
             End Using
         End Using
         Dim saved = IO.Path.Combine(folder, "project.one")
-        FileStore.doCrypt(New IO.FileInfo(working), saved)
+        FileStore.EncryptFile(New IO.FileInfo(working), saved)
         Assert.IsFalse(FileTests.IsSqlite(saved))
         AppData.TempPath = IO.Path.Combine(folder, "opened.db")
         FileStore.DecryptFile(New IO.FileInfo(saved))

@@ -1,12 +1,12 @@
 ''' <summary>
 ''' What the update dialog reads from the update server.
 ''' </summary>
-Public Module SessionState
+Public Module UpdateInformation
 
     ''' <summary>
     ''' The release notes of the version the update server offers, empty when it cannot be asked.
     ''' </summary>
-    Public Function wm_frmUpdate_GetONEUpdateInformasjon() As String
+    Public Function GetReleaseNotes() As String
         Try
             Using client As New Net.WebClient()
                 client.Encoding = Text.Encoding.UTF8

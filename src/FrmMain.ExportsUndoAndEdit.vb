@@ -461,14 +461,27 @@ Partial Public Class FrmMain
                 Return
             End If
             y = AppData.UndoSnapshots(AppData.UndoSnapshots.Count - 1)
-            ' The opposite-direction entry is added before y's contents are applied, so it is
-            ' created while the current state is still in place.
-            addREDO(y.Source)
         Else
             If AppData.RedoSnapshots.Count = 0 Then
                 Return
             End If
             y = AppData.RedoSnapshots(AppData.RedoSnapshots.Count - 1)
+        End If
+
+        ' The opposite-direction entry holds the attribute or rule that y restores, even when
+        ' another one is selected now; that one's row index means nothing there.
+        If y.Source = AppData.SourceKind.Entries And y.AttributeIndex <> AppData.CurrentIndex Then
+            AppData.CurrentIndex = y.AttributeIndex
+            AppData.ValueIndex = -1
+        ElseIf y.Source = AppData.SourceKind.RuleLines And y.RuleIndex <> AppData.SecondIndex Then
+            AppData.SecondIndex = y.RuleIndex
+            AppData.RuleLineIndex = -1
+        End If
+        ' The opposite-direction entry is added before y's contents are applied, so it is
+        ' created while the current state is still in place.
+        If action = AppData.HistoryDirection.doUNDO Then
+            addREDO(y.Source)
+        Else
             addUNDO(y.Source)
         End If
 

@@ -36,6 +36,28 @@ Public Class UndoTests
     End Sub
 
     <Test>
+    Public Sub RedoRestoresWhatItsUndoChangedWhileAnotherIsSelected()
+        AddAttributeWithValues("a1")
+        AddAttributeWithValues("b1")
+        Main.DataGridViewAttributes.CurrentCell = Main.DataGridViewAttributes(0, 0)
+        Main.toolStripButtonUndo.PerformClick()
+        Assert.AreEqual(0, AppData.Pages(1).GetValueCount())
+        Main.toolStripButtonRedo.PerformClick()
+        Assert.AreEqual("b1", AppData.Pages(1).GetValue(0).Key)
+        Assert.AreEqual("a1", AppData.Pages(0).GetValue(0).Key)
+        ' The same for rule lines: a line added to the first rule, then the second rule selected.
+        Main.RulesTabs.SelectTab(2)
+        Main.FirstButton.PerformClick()
+        Main.FirstButton.PerformClick()
+        Main.dataGridViewRules.CurrentCell = Main.dataGridViewRules(0, 0)
+        Main.FourthButton.PerformClick()
+        Main.dataGridViewRules.CurrentCell = Main.dataGridViewRules(0, 1)
+        Main.toolStripButtonUndo.PerformClick()
+        Main.toolStripButtonRedo.PerformClick()
+        Assert.AreEqual(2, AppData.ClassRules(0).GetNumberOfRuleLines())
+    End Sub
+
+    <Test>
     Public Sub UndoesRulesAndANewEditEmptiesRedo()
         AddAttributeWithValues("low")
         Main.RulesTabs.SelectTab(2)

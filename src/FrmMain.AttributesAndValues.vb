@@ -866,6 +866,8 @@ Partial Public Class FrmMain
             .Item(2, AppData.SecondIndex).Value = AppData.ClassRules(AppData.SecondIndex).GetInformation()
 
         End With
+        ' Moving the rules grid to the copy shows its lines, as a click on its row does.
+        dataGridViewRules.CurrentCell = dataGridViewRules(0, AppData.SecondIndex)
 
 
     End Sub

@@ -55,6 +55,19 @@ Public Class RuleTests
     End Sub
 
     <Test>
+    Public Sub LineEditsAfterDuplicatingGoIntoTheSelectedCopy()
+        AddRuleToProject()
+        FillLine(0, 0, "low")
+        Main.FirstButton.PerformClick()
+        Main.dataGridViewRules.CurrentCell = Main.dataGridViewRules(0, 0)
+        Main.ActionTextButton.PerformClick()
+        Assert.AreEqual(2, Main.dataGridViewRules.CurrentRow.Index)
+        Lines()(3, 0).Value = "high"
+        Assert.AreEqual("low", AppData.ClassRules(0).GetRuleLine(0).GetValueName())
+        Assert.AreEqual("high", AppData.ClassRules(2).GetRuleLine(0).GetValueName())
+    End Sub
+
+    <Test>
     Public Sub SetsActionAndInformation()
         AddRuleToProject()
         PickInCell(Main.dataGridViewRules, 1, 0, 1)

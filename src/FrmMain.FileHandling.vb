@@ -134,7 +134,11 @@ Partial Public Class FrmMain
             End If
 
         Catch ex As Exception
-            MsgBox(ResourceStrings.LookupString(1961119767) & Environment.NewLine & ex.Source, MsgBoxStyle.Critical, ResourceStrings.LookupString(1961120762))
+            ' This runs on a worker thread. The message is shown on the form's thread, because Mono
+            ' crashes now and then when a second thread paints a window beside the form.
+            Invoke(New MethodInvoker(Sub()
+                                         MsgBox(ResourceStrings.LookupString(1961119767) & Environment.NewLine & ex.Source, MsgBoxStyle.Critical, ResourceStrings.LookupString(1961120762))
+                                     End Sub))
         Finally
             ' Disposing a transaction that was not committed rolls it back.
             If trs IsNot Nothing Then trs.Dispose()

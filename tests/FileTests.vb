@@ -27,7 +27,11 @@ Public Class FileTests
         Dim target = IO.Path.Combine(_folder, "login.one")
         ' A copy left behind by an earlier save is overwritten.
         IO.File.WriteAllText(AppData.TempPath & ".delete", "")
-        Using watcher As New DialogWatcher With {.OnDialog = DialogWatcher.TypesFileName(target)}
+        Dim fromWorker = False
+        Using watcher As New DialogWatcher With {.OnDialog = Sub(dialog)
+                                                                  fromWorker = fromWorker OrElse dialog.InvokeRequired
+                                                                  DialogWatcher.TypesFileName(target)(dialog)
+                                                              End Sub}
             Main.SaveButton.PerformClick()
             Assert.IsTrue(IO.File.Exists(target))
             Dim first = IO.File.ReadAllBytes(target)
@@ -38,6 +42,9 @@ Public Class FileTests
             CollectionAssert.AreNotEqual(first, IO.File.ReadAllBytes(target))
         End Using
         Assert.IsFalse(IsSqlite(target))
+        ' The save's worker shows its error on the form's thread (a message box of its own thread
+        ' crashes Mono now and then).
+        Assert.IsFalse(fromWorker)
         Assert.AreEqual(target, AppData.ProjectPath)
         Assert.IsFalse(AppData.IsModified)
     End Sub
